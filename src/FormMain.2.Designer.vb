@@ -1,0 +1,56 @@
+Partial Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuPop As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuPush As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuPushManual As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFix As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuUnFix As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuEditSepa5 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuKeyRight As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuKeyDown As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuKeyStop As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDirection As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuClip As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MenuEdit As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDataR As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDataS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDataT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDataC As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDataD As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuDataL As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuViewSepa1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuTableT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTableC As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents MenuView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTryAll As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTryRange As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuTry As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuJustifyAll As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuJustifyRange As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuJustify As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuVerifyAll As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuVerifyRange As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuSure As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents MenuMain As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFont As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuToolSepa1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuToolBar As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MenuTool As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHomePage As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuHelpSepa1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuHelpVersion As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MainMenu As System.Windows.Forms.MenuStrip
+	Public WithEvents tsbSave As System.Windows.Forms.ToolStripButton
+	Public WithEvents tsbPrint As System.Windows.Forms.ToolStripButton
+    Public WithEvents tsbSepa2 As System.Windows.Forms.ToolStripSeparator
+	Public WithEvents tsbUndo As System.Windows.Forms.ToolStripButton
+    Public WithEvents tsbRedo As System.Windows.Forms.ToolStripButton
+    Public WithEvents tsbSepa3 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents tsbKeyRight As System.Windows.Forms.ToolStripButton
+    Public WithEvents tsbKeyDown As System.Windows.Forms.ToolStripButton
+    Public WithEvents tsbKeyStop As System.Windows.Forms.ToolStripButton
+	Public WithEvents tsbSepa4 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents tsbTry As System.Windows.Forms.ToolStripButton
+End Class

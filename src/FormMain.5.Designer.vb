@@ -1,0 +1,56 @@
+Partial Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents MenuHelp As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumCut As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumCopy As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumAppend As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumPaste As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumDuplicate As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumDelete As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumEditSepa1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents pumLineCut As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumLinePaste As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumLineOrder As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumLineInsert As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumLineDelete As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT4 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT6 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppT7 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppTCancel As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppC As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppC1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppC2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppC3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppC4 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppC5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSuppCCancel As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumSepaM1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents pumMove As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumPop As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumPush As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumPushManual As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumFix As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents pumUnFix As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents tsbSepa1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHelpResist As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpVerUp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpStartVerUp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpSepa2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuTryReset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents mnuPara As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuAuxN As System.Windows.Forms.ToolStripMenuItem
+End Class

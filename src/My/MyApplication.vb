@@ -4,7 +4,7 @@ Namespace My
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs) Handles Me.Startup
             ' Startup fires before the main form exists, and DPI awareness must be set before any
             ' window is created.
-            SetProcessDPIAware()
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetProcessDPIAware()
         End Sub
 
         Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException

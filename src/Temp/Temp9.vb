@@ -1,0 +1,5 @@
+' TEMPORARY signature for issue 9.
+Module TempTTX
+    Public Sub LoadTTX()
+    End Sub
+End Module

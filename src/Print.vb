@@ -54,6 +54,7 @@ Module Print
         Dim Day1, Day2 As Integer
         Dim I, I1, J, K, H1 As Integer
         If PageNo = 1 Then
+            ReDim C(NDH)
             ' The thin pen is 1/25 of a line height and the thick pen is twice that.
             Y0 = PrintCharH / 25
             Pen1.Width = Y0

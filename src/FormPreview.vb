@@ -1,0 +1,45 @@
+''' <summary>
+''' Print preview of FormPrint's document, one page at a time. OkF is True only when closed through
+''' 印刷; FormPrint then prints the document.
+''' </summary>
+Friend Class FormPreview
+	Inherits System.Windows.Forms.Form
+
+	Private Sub FormPreview_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+		' The dialog is hidden, not disposed, when it closes, so each showing starts over here.
+		If Not Visible Then Exit Sub
+		OkF = False
+		PrintPreviewControl1.StartPage = 0
+		ShowPage()
+	End Sub
+
+	''' <summary>Called after the last preview page is drawn: PageN bounds the page buttons.</summary>
+	Public Sub SetPageN()
+		ShowPage()
+	End Sub
+
+	Private Sub ShowPage()
+		Dim P As Integer = PrintPreviewControl1.StartPage + 1
+		lblPage.Text = P & "/" & PageN
+		mnuPrev.Enabled = P > 1
+		mnuNext.Enabled = P < PageN
+	End Sub
+
+	Private Sub mnuPrev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPrev.Click, mnuNext.Click
+		If sender Is mnuPrev Then
+			PrintPreviewControl1.StartPage -= 1
+		Else
+			PrintPreviewControl1.StartPage += 1
+		End If
+		ShowPage()
+	End Sub
+
+	Private Sub mnuPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPrint.Click
+		OkF = True
+		Close()
+	End Sub
+
+	Private Sub mnuClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuClose.Click
+		Close()
+	End Sub
+End Class

@@ -275,7 +275,7 @@ Friend Class FormData
 
         SaveForm(Me, SectionA)
         SetKeyInt(SectionA, "ColWidth0", DataGridView1.RowHeadersWidth)
-        For IA = 1 To JN
+        For IA = 1 To FixColN + JN
             SetKeyInt(SectionA, "ColWidth" & Mid(Str(IA), 2), DataGridView1.Columns(IA - 1).Width)
         Next
     End Sub

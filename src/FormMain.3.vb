@@ -551,11 +551,13 @@ Partial Friend Class FormMain
                 If .LoadF = True Then
                     If .Visible = True Then
                         .Close()
+                        .Dispose()
                         FormDataA(FormNo) = New FormData
                         FormDataA(FormNo).FormNo = FormNo
                         FormDataA(FormNo).Show()
                     Else
                         .Close()
+                        .Dispose()
                         FormDataA(FormNo) = New FormData
                         FormDataA(FormNo).FormNo = FormNo
                     End If

@@ -143,7 +143,7 @@
         '
         Me.cmbDMin.Location = New System.Drawing.Point(145, 298)
         Me.cmbDMin.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbDMin.MaxLength = 1
+        Me.cmbDMin.MaxLength = 2
         Me.cmbDMin.Name = "cmbDMin"
         Me.cmbDMin.Size = New System.Drawing.Size(64, 23)
         Me.cmbDMin.TabIndex = 17
@@ -242,7 +242,7 @@
         '
         Me.cmbHCont.Location = New System.Drawing.Point(213, 368)
         Me.cmbHCont.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbHCont.MaxLength = 1
+        Me.cmbHCont.MaxLength = 2
         Me.cmbHCont.Name = "cmbHCont"
         Me.cmbHCont.Size = New System.Drawing.Size(64, 23)
         Me.cmbHCont.TabIndex = 21
@@ -253,7 +253,7 @@
         '
         Me.cmbHTot.Location = New System.Drawing.Point(181, 338)
         Me.cmbHTot.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbHTot.MaxLength = 1
+        Me.cmbHTot.MaxLength = 2
         Me.cmbHTot.Name = "cmbHTot"
         Me.cmbHTot.Size = New System.Drawing.Size(64, 23)
         Me.cmbHTot.TabIndex = 19
@@ -264,7 +264,7 @@
         '
         Me.cmbDContN.Location = New System.Drawing.Point(145, 268)
         Me.cmbDContN.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbDContN.MaxLength = 1
+        Me.cmbDContN.MaxLength = 2
         Me.cmbDContN.Name = "cmbDContN"
         Me.cmbDContN.Size = New System.Drawing.Size(64, 23)
         Me.cmbDContN.TabIndex = 15
@@ -275,7 +275,7 @@
         '
         Me.cmbDCont.Location = New System.Drawing.Point(145, 238)
         Me.cmbDCont.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbDCont.MaxLength = 1
+        Me.cmbDCont.MaxLength = 2
         Me.cmbDCont.Name = "cmbDCont"
         Me.cmbDCont.Size = New System.Drawing.Size(64, 23)
         Me.cmbDCont.TabIndex = 13
@@ -286,7 +286,7 @@
         '
         Me.cmbDTot.Location = New System.Drawing.Point(145, 208)
         Me.cmbDTot.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbDTot.MaxLength = 1
+        Me.cmbDTot.MaxLength = 2
         Me.cmbDTot.Name = "cmbDTot"
         Me.cmbDTot.Size = New System.Drawing.Size(64, 23)
         Me.cmbDTot.TabIndex = 11
@@ -494,7 +494,7 @@
         '
         Me.cmbYearTime.Location = New System.Drawing.Point(163, 135)
         Me.cmbYearTime.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbYearTime.MaxLength = 3
+        Me.cmbYearTime.MaxLength = 4
         Me.cmbYearTime.Name = "cmbYearTime"
         Me.cmbYearTime.Size = New System.Drawing.Size(64, 23)
         Me.cmbYearTime.TabIndex = 7
@@ -505,7 +505,7 @@
         '
         Me.cmbNowTime.Location = New System.Drawing.Point(163, 166)
         Me.cmbNowTime.Margin = New System.Windows.Forms.Padding(4)
-        Me.cmbNowTime.MaxLength = 3
+        Me.cmbNowTime.MaxLength = 4
         Me.cmbNowTime.Name = "cmbNowTime"
         Me.cmbNowTime.Size = New System.Drawing.Size(64, 23)
         Me.cmbNowTime.TabIndex = 9

@@ -1327,8 +1327,7 @@ UpSkip:
                 End If
 
                 If .HContF Then
-                    ' Only periods 1 to 6 are examined here.
-                    For i = 1 To 6
+                    For i = 1 To MHour
                         VC = 0
                         For j = 1 To ND
                             If GetV1(n, j, i) = 0 Then
@@ -1346,8 +1345,7 @@ UpSkip:
                     Next 
                 End If
                 If .HTotF Then
-                    ' Only periods 1 to 6 are examined here.
-                    For i = 1 To 6
+                    For i = 1 To MHour
                         If GetTPTot(n, i) > .HTot Then
                             JustHTot(n, i)
                         End If
@@ -2921,7 +2919,7 @@ pp:
 				Case 15
 					WS = "補助監督回数が" & StrInt(.AuxN) & "回を越える"
 				Case 16
-					WS = RName(EG, 0) & "の監督回数が" & StrInt(.GroupN) & "回を越える"
+					WS = GName(EG, 0) & "の監督回数が" & StrInt(.GroupN) & "回を越える"
 				Case 17
 					WS = "グループが異なる"
 				Case 18
@@ -2933,7 +2931,7 @@ pp:
 				Case 21
 					WS = "年間の監督時間が" & StrInt(.YearTime) & "分を越える"
 				Case 22
-					WS = "今回の監督時間が" & StrInt(.NowTime) & "時間を越える"
+					WS = "今回の監督時間が" & StrInt(.NowTime) & "分を越える"
 			End Select
 		End With
 		GetError = WS

@@ -37,7 +37,7 @@ Partial Module VBAll
     Private ReadOnly IC As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
 
     Public Sub swOpen(ByVal P As String, ByVal A As Boolean)
-        SW = New IO.StreamWriter(P, A, Text.Encoding.UTF8)
+        SW = New IO.StreamWriter(P, A, New Text.UTF8Encoding(False))
     End Sub
 
     Public Sub swWriteData(ByVal S As String)
@@ -185,7 +185,7 @@ Partial Module VBAll
 
     ''' <summary>Sets the program's folders; the per-user data folder is created here.</summary>
     Public Sub GetAppPath()
-        SysPath = IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
+        SysPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar)
         LocalAppDataPath = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), ProjectSubFolder)
         IO.Directory.CreateDirectory(LocalAppDataPath)
         LocalUserDataPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
@@ -242,27 +242,33 @@ Partial Module VBAll
 #Region "Form helpers"
 
     ''' <summary>
-    ''' Moves combo B over the N-th run of □ in check box C's text, centred on it, so the combo
-    ''' reads as part of the sentence. C and B share a parent.
+    ''' Moves combo B over the N-th run of □ in check box C's text, centred on the run and the
+    ''' full-width spaces around it, so the combo reads as part of the sentence. C and B share a
+    ''' parent.
     ''' </summary>
     Public Sub AdjustControl(ByVal C As CheckBox, ByVal B As ComboBox, Optional ByVal N As Integer = 1)
         Dim T As String = C.Text
-        Dim I As Integer = 0, J As Integer
-        Dim K As Integer
+        Dim I As Integer = 0, J As Integer, K As Integer
         For K = 1 To N
             I = T.IndexOf("□"c, I)
             If I < 0 Then Exit Sub
             J = I
-            Do While J < T.Length AndAlso T(J) = "□"c
+            Do While J < T.Length AndAlso (T(J) = "□"c OrElse T(J) = "　"c)
                 J = J + 1
             Loop
             If K < N Then I = J
         Next
+        Do While I > 0 AndAlso T(I - 1) = "　"c
+            I = I - 1
+        Loop
         Dim TF As TextFormatFlags = TextFormatFlags.NoPadding Or TextFormatFlags.SingleLine
         Dim X0 As Integer = TextRenderer.MeasureText(T.Substring(0, I), C.Font, Size.Empty, TF).Width
         Dim W As Integer = TextRenderer.MeasureText(T.Substring(I, J - I), C.Font, Size.Empty, TF).Width
         ' The check glyph and its gap come before the text.
-        Dim G As Integer = C.Height - C.Padding.Vertical
+        Dim G As Integer
+        Using GR As Graphics = C.CreateGraphics()
+            G = CheckBoxRenderer.GetGlyphSize(GR, VisualStyles.CheckBoxState.UncheckedNormal).Width + 4
+        End Using
         B.Left = C.Left + G + X0 + (W - B.Width) \ 2
         B.Top = C.Top + (C.Height - B.Height) \ 2
         B.BringToFront()

@@ -174,6 +174,7 @@ pp:
 
                 FormResult.Visible = False
 
+                If FormDataA(8).LoadF = False Then FormDataA(8).Show()
                 FormDataA(8).Visible = False
 
                 DisplayTTable()
@@ -1924,6 +1925,7 @@ pp:
 		Dim j, i, t As Integer
 		
 		JustifyNo = 3
+		If FormDataA(8).LoadF = False Then FormEditShow(8)
 		
         For i = 1 To NChecked
             t = CheckedT(i)

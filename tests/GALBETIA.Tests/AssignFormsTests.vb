@@ -1,0 +1,199 @@
+''' <summary>
+''' The assignment jobs through the menus and the dialogs of issue 7: one day of two periods, two
+''' rooms 1A and 1B, four teachers; each period lasts 50 minutes.
+''' </summary>
+Public Class AssignFormsTests
+
+    Private Shared ReadOnly Main As FormMain = My.MyProject.Forms.FormMain
+
+    Private Shared Sub NewData()
+        TestApp.Start()
+        ClearGALBETIA()
+        NG = 0 : NAux = 0 : ND = 1 : NT = 4 : NC = 2
+        DName(1, 0) = "6/1" : DName(1, 1) = "月" : DName(1, 2) = "2" : DayHour(1) = 2
+        For H = 1 To 2
+            DataL(1, 1, H) = (8 + H) & ":00" : DataL(2, 1, H) = (8 + H) & ":50"
+        Next
+        For T = 1 To NT
+            For K = 0 To jnT : TName(T, K) = "" : Next
+            TName(T, 0) = "教師" & T
+        Next
+        For C = 1 To NC
+            For K = 0 To jnC : CName(C, K) = "" : Next
+            CName(C, 0) = "1" & ChrW(64 + C)
+        Next
+        SetDH() : SetCourse() : SetGroupC() : SetGroupT() : SetTPara() : SetTRoom()
+        SetTime() : SetKOrder()
+        WriteF = False
+    End Sub
+
+    ''' <summary>Teacher T supervises room C in period H, as GetData's tables hold it.</summary>
+    Private Shared Sub Place(ByVal C As Integer, ByVal T As Integer, ByVal H As Integer)
+        CTable(C, 1, H) = T : TTable(T, 1, H) = C : KNow(T) += 1
+        SetTime() : SetKOrder()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the coming modal dialogs in turn, one step each; a step may raise a nested dialog,
+    ''' which the next step answers.
+    ''' </summary>
+    Private Shared Sub Answer(ByVal ParamArray Steps As Action(Of Form)())
+        Dim N As Integer = 0
+        Dim Last As Form = Nothing
+        Dim Tm As New Timer With {.Interval = 200}
+        AddHandler Tm.Tick, Sub()
+                                ' Without a window manager Form.ActiveForm stays empty; the newest modal form is on top.
+                                Dim F As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(X) X.Modal And X.Visible)
+                                If F Is Nothing OrElse N = Steps.Length Then Exit Sub
+                                If F Is Last AndAlso F.Visible Then Exit Sub
+                                Last = F : N += 1
+                                If N = Steps.Length Then Tm.Stop()
+                                Steps(N - 1)(F)
+                            End Sub
+        Tm.Start()
+    End Sub
+
+    Private Shared ReadOnly CloseIt As Action(Of Form) = Sub(F) F.Close()
+
+    ''' <summary>FormPara with only 今回の回数 at most 1.</summary>
+    Private Shared ReadOnly NowN1 As Action(Of Form) =
+        Sub(F)
+            Dim P = DirectCast(F, FormPara)
+            P.btnInit.PerformClick()
+            P.chkNowN.Checked = True : P.cmbNowN.Text = "1"
+            P.btnOK.PerformClick()
+        End Sub
+
+    Private Shared Function Slots(ByVal T As Integer) As Integer
+        Return -CInt(TTable(T, 1, 1) <> 0) - CInt(TTable(T, 1, 2) <> 0)
+    End Function
+
+    <Fact>
+    Public Sub AutoAssignFillsEmptyRoomsWithinTeacherLimit()
+        NewData()
+        UsableB = True
+        Answer(Sub(F) DirectCast(F, FormAssignPause).btnOK.PerformClick(), NowN1, CloseIt)
+        Main.mnuTryAll.PerformClick()
+        For C = 1 To NC
+            Assert.True(CTable(C, 1, 1) > 0 And CTable(C, 1, 2) > 0)
+        Next
+        For T = 1 To NT
+            Assert.Equal(1, Slots(T))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub VerifyListsTeacherOverLimitAndMarksTable8()
+        NewData()
+        Place(1, 2, 1) : Place(1, 2, 2)
+        ' Table 8 never opened yet, as after an import.
+        FormDataA(8).Dispose() : FormDataA(8) = New FormData() : FormDataA(8).FormNo = 8
+        Answer(NowN1)
+        Main.mnuVerifyAll.PerformClick()
+        Assert.Equal(New Object() {ChrW(12288) & "教師2"}, My.MyProject.Forms.FormResult.List1.Items.Cast(Of Object).ToArray())
+        Assert.Equal(MarkColor, FormDataA(8).DataGridView1.Rows(1).Cells(2).Style.BackColor)
+        Assert.Equal(1, FormDataA(8).DataGridView1.CurrentCell.RowIndex)
+    End Sub
+
+    <Fact>
+    Public Sub JustifyMovesPieceOffTeacherOverLimit()
+        NewData()
+        Place(1, 1, 1) : Place(1, 1, 2)
+        Answer(NowN1, CloseIt)
+        Main.mnuJustifyAll.PerformClick()
+        Assert.Equal(1, Slots(1))
+        Assert.True(CTable(1, 1, 1) > 0 And CTable(1, 1, 2) > 0)
+        Assert.Equal("◎教師1", My.MyProject.Forms.FormResult.List1.Items(0))
+    End Sub
+
+    <Fact>
+    Public Sub PushPlacesChosenRoom()
+        NewData()
+        FormEditShow(8)
+        With FormDataA(8).DataGridView1
+            .CurrentCell = .Rows(1).Cells(3)
+            Main.SetPopUpMenu(FormDataA(8).DataGridView1, 0, 0, 8, NDH)
+        End With
+        Main.ContextMenuStrip1.Close()
+        Dim Rooms As Object() = Nothing
+        Answer(Sub(F)
+                   Dim S = DirectCast(F, FormSelect)
+                   Rooms = S.List1.Items.Cast(Of Object).ToArray()
+                   S.List1.SelectedIndex = 1 : S.btnOK.PerformClick()
+               End Sub, Sub(F) DirectCast(F, FormSure).mnuOk.PerformClick())
+        Main.pumPush.PerformClick()
+        Assert.Equal(New Object() {"1A", "1B"}, Rooms)
+        Assert.Equal(2, Math.Abs(TTable(2, 1, 2)))
+        Assert.Equal(0, CTable(1, 1, 2))
+    End Sub
+
+    <Fact>
+    Public Sub KanMarkTakesChosenWeekdayAndPeriod()
+        NewData()
+        IA = 1 : IB = 2 : JA = 1 : JB = 2
+        Dim Rows As Object() = Nothing
+        Answer(Sub(F)
+                   Dim S = DirectCast(F, FormSelect)
+                   Rows = {S.List1.Items(0), S.List1.Items(13), S.List1.Items.Count}
+                   S.List1.SelectedIndex = 13 : S.btnOK.PerformClick()
+               End Sub)
+        Main.pumSuppC5.PerformClick()
+        Assert.Equal(New Object() {"自動", "火３", 71}, Rows)
+        Assert.Equal(-50203, CTable(1, 1, 1))
+        Assert.Equal(-50203, CTable(2, 1, 2))
+    End Sub
+
+    <Fact>
+    Public Sub TeacherRoomsWrittenAsCommaList()
+        NewData()
+        FormEditShow(4)
+        Dim G = FormDataA(4).DataGridView1
+        G.CurrentCell = G.Rows(0).Cells(6)
+        G.CurrentCell.Value = "1B"
+        Dim Chosen As Integer() = Nothing
+        Answer(Sub(F)
+                   Dim S = DirectCast(F, FormSelectRoom)
+                   Chosen = S.List1.SelectedIndices.Cast(Of Integer).ToArray()
+                   S.List1.SetSelected(0, True) : S.btnOK.PerformClick()
+               End Sub)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G, {New DataGridViewCellEventArgs(6, 0)})
+        Assert.Equal({1}, Chosen)
+        Assert.Equal("1A,1B", G.Rows(0).Cells(6).Value)
+    End Sub
+
+    <Fact>
+    Public Sub AuxCountKeepsUsedRowAndClearsNewOnes()
+        NewData()
+        NAux = 2 : SetCourse()
+        CTable(4, 1, 1) = cTantou
+        CTable(5, 1, 2) = 3
+        Dim Refused As Boolean
+        Answer(Sub(F)
+                   Dim A = DirectCast(F, FormNAux)
+                   A.nudAux.Value = 1 : A.btnOK.PerformClick()
+                   Refused = A.Visible And NAux = 2
+                   A.nudAux.Value = 3 : A.btnOK.PerformClick()
+               End Sub, CloseIt)
+        Main.mnuAuxN.PerformClick()
+        Assert.True(Refused)
+        Assert.Equal(3, NAux)
+        Assert.Equal(5, NX)
+        Assert.Equal("補３", CName(5, 0))
+        Assert.Equal(0, CTable(5, 1, 2))
+        Assert.Equal(cTantou, CTable(4, 1, 1))
+    End Sub
+
+    <Fact>
+    Public Sub OptionTurnsTable8CountsIntoMinutes()
+        NewData()
+        Place(1, 1, 1) : Place(2, 1, 2)
+        FormEditShow(8)
+        Answer(Sub(F)
+                   Dim O = DirectCast(F, FormOption)
+                   O.optTime.Checked = True : O.btnOK.PerformClick()
+               End Sub)
+        Main.mnuOption.PerformClick()
+        TCountF = True
+        Assert.Equal(100, FormDataA(8).DataGridView1.Rows(0).Cells(0).Value)
+    End Sub
+End Class

@@ -20,9 +20,10 @@ Friend Class FormResult
 
     Private Sub FormResult_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         SetFormOder(cFormResult)
-        ' DisplayTTable wiped the yellow marks of the listed teachers. Not while a run is going:
-        ' ReDrawMark switches JustifyNo to 3, and the first listed teacher shows this form mid-run.
-        If ReDrawMarkF And ExecutingF = False Then ReDrawMark()
+        ' DisplayTTable wiped the yellow marks of the listed teachers. Not in the middle of a run,
+        ' where the first listed teacher shows this form: ReDrawMark switches JustifyNo to 3.
+        ' 適正化 runs with FormExe open, and 条件確認 with table 8 hidden.
+        If ReDrawMarkF And ExecutingF = False And FormDataA(8).Visible Then ReDrawMark()
     End Sub
 
     Private Sub FormResult_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

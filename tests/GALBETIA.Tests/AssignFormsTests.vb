@@ -85,13 +85,14 @@ Public Class AssignFormsTests
     <Fact>
     Public Sub VerifyListsTeacherOverLimitAndMarksTable8()
         NewData()
-        Place(1, 2, 1) : Place(1, 2, 2)
+        Place(1, 2, 1) : Place(1, 2, 2) : Place(2, 3, 1) : Place(2, 3, 2)
         ' Table 8 never opened yet, as after an import.
         FormDataA(8).Dispose() : FormDataA(8) = New FormData() : FormDataA(8).FormNo = 8
         Answer(NowN1)
         Main.mnuVerifyAll.PerformClick()
-        Assert.Equal(New Object() {ChrW(12288) & "教師2"}, My.MyProject.Forms.FormResult.List1.Items.Cast(Of Object).ToArray())
-        Assert.Equal(MarkColor, FormDataA(8).DataGridView1.Rows(1).Cells(2).Style.BackColor)
+        Assert.Equal(New Object() {ChrW(12288) & "教師2", ChrW(12288) & "教師3"}, My.MyProject.Forms.FormResult.List1.Items.Cast(Of Object).ToArray())
+        Assert.True(FormDataA(8).Visible)
+        Assert.Equal(MarkColor, FormDataA(8).DataGridView1.Rows(2).Cells(3).Style.BackColor)
         Assert.Equal(1, FormDataA(8).DataGridView1.CurrentCell.RowIndex)
     End Sub
 

@@ -8,6 +8,10 @@ Public Class AssignFormsTests
 
     Private Shared Sub NewData()
         TestApp.Start()
+        ' Answers a failed test left waiting.
+        For Each Tm In Waiting : Tm.Stop() : Next
+        ' Edits still in the grids go into the old data first, as when a file dialog takes the focus.
+        GetDataAll()
         ClearGALBETIA()
         NG = 0 : NAux = 0 : ND = 1 : NT = 4 : NC = 2
         DName(1, 0) = "6/1" : DName(1, 1) = "月" : DName(1, 2) = "2" : DayHour(1) = 2
@@ -24,6 +28,8 @@ Public Class AssignFormsTests
         Next
         SetDH() : SetCourse() : SetGroupC() : SetGroupT() : SetTPara() : SetTRoom()
         SetTime() : SetKOrder()
+        ' As after opening a file: the open grids show the new data.
+        SetDataAll()
         WriteF = False
     End Sub
 
@@ -34,21 +40,26 @@ Public Class AssignFormsTests
     End Sub
 
     ''' <summary>
-    ''' Answers the coming modal dialogs in turn, one step each; a step may raise a nested dialog,
-    ''' which the next step answers.
+    ''' Answers the coming modal dialogs in turn. The rest wait on a timer of their own, so that a
+    ''' dialog that a step raises (a message) is answered while the step is still running.
     ''' </summary>
     Private Shared Sub Answer(ByVal ParamArray Steps As Action(Of Form)())
-        Dim N As Integer = 0
-        Dim Last As Form = Nothing
+        AnswerAfter(Nothing, Steps)
+    End Sub
+
+    Private Shared ReadOnly Waiting As New List(Of Timer)
+
+    Private Shared Sub AnswerAfter(ByVal Last As Form, ByVal Steps As Action(Of Form)())
+        If Steps.Length = 0 Then Exit Sub
         Dim Tm As New Timer With {.Interval = 200}
+        Waiting.Add(Tm)
         AddHandler Tm.Tick, Sub()
                                 ' Without a window manager Form.ActiveForm stays empty; the newest modal form is on top.
                                 Dim F As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(X) X.Modal And X.Visible)
-                                If F Is Nothing OrElse N = Steps.Length Then Exit Sub
-                                If F Is Last AndAlso F.Visible Then Exit Sub
-                                Last = F : N += 1
-                                If N = Steps.Length Then Tm.Stop()
-                                Steps(N - 1)(F)
+                                If F Is Nothing OrElse F Is Last Then Exit Sub
+                                Tm.Stop()
+                                AnswerAfter(F, Steps.Skip(1).ToArray())
+                                Steps(0)(F)
                             End Sub
         Tm.Start()
     End Sub
@@ -63,6 +74,11 @@ Public Class AssignFormsTests
             P.chkNowN.Checked = True : P.cmbNowN.Text = "1"
             P.btnOK.PerformClick()
         End Sub
+
+    ''' <summary>Table 8 not opened yet, as after an import.</summary>
+    Private Shared Sub Table8Unopened()
+        FormDataA(8).Dispose() : FormDataA(8) = New FormData() : FormDataA(8).FormNo = 8
+    End Sub
 
     Private Shared Function Slots(ByVal T As Integer) As Integer
         Return -CInt(TTable(T, 1, 1) <> 0) - CInt(TTable(T, 1, 2) <> 0)
@@ -86,8 +102,7 @@ Public Class AssignFormsTests
     Public Sub VerifyListsTeacherOverLimitAndMarksTable8()
         NewData()
         Place(1, 2, 1) : Place(1, 2, 2) : Place(2, 3, 1) : Place(2, 3, 2)
-        ' Table 8 never opened yet, as after an import.
-        FormDataA(8).Dispose() : FormDataA(8) = New FormData() : FormDataA(8).FormNo = 8
+        Table8Unopened()
         Answer(NowN1)
         Main.mnuVerifyAll.PerformClick()
         Assert.Equal(New Object() {ChrW(12288) & "教師2", ChrW(12288) & "教師3"}, My.MyProject.Forms.FormResult.List1.Items.Cast(Of Object).ToArray())
@@ -97,14 +112,18 @@ Public Class AssignFormsTests
     End Sub
 
     <Fact>
-    Public Sub JustifyMovesPieceOffTeacherOverLimit()
+    Public Sub JustifyMovesPieceOffTeacherOverLimitAndMarksRest()
         NewData()
-        Place(1, 1, 1) : Place(1, 1, 2)
+        Place(1, 1, 1) : Place(1, 1, 2) : Place(2, 2, 1) : Place(2, 2, 2)
+        TTable(4, 1, 1) = -30003 : TTable(4, 1, 2) = -30003
+        Table8Unopened()
         Answer(NowN1, CloseIt)
         Main.mnuJustifyAll.PerformClick()
         Assert.Equal(1, Slots(1))
+        Assert.Equal(2, Slots(2))
         Assert.True(CTable(1, 1, 1) > 0 And CTable(1, 1, 2) > 0)
-        Assert.Equal("◎教師1", My.MyProject.Forms.FormResult.List1.Items(0))
+        Assert.Equal(New Object() {"◎教師1", "×教師2"}, My.MyProject.Forms.FormResult.List1.Items.Cast(Of Object).ToArray())
+        Assert.Equal(MarkColor, FormDataA(8).DataGridView1.Rows(1).Cells(2).Style.BackColor)
     End Sub
 
     <Fact>

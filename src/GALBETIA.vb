@@ -3134,6 +3134,136 @@ pp:
 
     End Sub
 	
+    ''' <summary>
+    ''' Reads FileName in exactly the order SaveGALBETIA writes it. MenuNo 2 (新規に開く) keeps the
+    ''' data but empties FileName, so the file stays out of the recent list and 上書き保存 asks
+    ''' for a new name.
+    ''' </summary>
+    Public Sub LoadGALBETIA()
+
+        Dim i, j, k, m, C, D, H As Integer
+        Dim Ver As String = "", VerF As String = ""
+
+        ClearGALBETIA()
+
+        Try
+            srOpen(FileName)
+
+            srReadData(Ver)
+            srReadData(VerF)   'フォームのバージョン
+            srReadData(HTitle)
+            srReadData(NR)
+            For k = 1 To NR
+                srReadData(RName(k, 0))
+                srReadData(RName(k, 1))
+            Next
+
+            srReadData(NG)
+            For k = 1 To NG
+                srReadData(GName(k, 0))
+            Next
+
+            srReadData(NS)
+            For k = 1 To NS
+                srReadData(SName(k, 0))
+            Next
+
+            srReadData(NT)
+            For k = 1 To NT
+                For m = 0 To 6
+                    srReadData(TName(k, m))
+                Next
+            Next
+
+            srReadData(NC)
+            For k = 1 To NC
+                For m = 0 To 3
+                    srReadData(CName(k, m))
+                Next
+            Next
+
+            srReadData(ND)
+            For k = 1 To ND
+                srReadData(DName(k, 0))
+                srReadData(DName(k, 1))
+                srReadData(DName(k, 2))
+            Next
+
+            For j = 0 To ND
+                srReadData(DayHour(j))
+            Next
+
+            srReadData(NL)
+            For i = 1 To NL
+                For k = 1 To ND
+                    For j = 1 To DayHour(k)
+                        srReadData(DataL(i, k, j))
+                    Next
+                Next
+            Next
+
+            For k = 1 To NT
+                srReadData(KNow(k))
+            Next
+
+            For k = 1 To NT
+                srReadData(TimeNow(k))
+            Next
+
+            srReadData(NAux)
+            NX = NC + NAux
+            For C = 1 To NX
+                For D = 1 To ND
+                    For H = 1 To DayHour(D)
+                        srReadData(CTable(C, D, H))
+                        srReadData(ETable(C, D, H))
+                    Next
+                Next
+            Next
+
+            For k = 1 To NT
+                For D = 0 To ND
+                    For H = 0 To DayHour(D)
+                        srReadData(TTable(k, D, H))
+                    Next
+                Next
+            Next
+
+            For k = 1 To NT
+                srReadData(KAux(k))
+            Next
+
+            ReadPara(Ver)
+
+            srClose()
+        Catch
+            srClose()
+            MsgOkE(ErrorToString)
+            OkF = False
+            Exit Sub
+        End Try
+
+        GetPara()
+        SetDH()
+        SetCourse()
+        SetGroupC()
+        SetGroupT()
+        SetTPara()
+        SetTRoom()
+        SetKOrder()
+        SetTime()
+
+        If MenuNo = 2 Then
+            FileName = ""
+        Else
+            SetFileName()
+        End If
+        WriteF = False
+        MakedF = False
+        OkF = True
+
+    End Sub
+	
 	Public Sub IniPara()
 		
 		Dim L, k As Integer

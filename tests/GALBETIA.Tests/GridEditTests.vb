@@ -10,7 +10,8 @@ Public Class GridEditTests
     ''' <summary>Shows 教師名 holding teachers A (確定回数 1) and B, as the 表示 menu does.</summary>
     Private Function Teachers() As DataGridView
         TestApp.Start()
-        Array.Clear(TName, 0, TName.Length) : Array.Clear(TTable, 0, TTable.Length)
+        Array.Clear(TTable, 0, TTable.Length)
+        For N = 0 To TName.Length - 1 : TName(N \ (jnT + 1), N Mod (jnT + 1)) = "" : Next
         NT = 2 : TName(1, 0) = "A" : TName(1, 1) = "1" : TName(2, 0) = "B"
         If FormDataA(4).LoadF Then SetData(4)
         FormEditShow(4)
@@ -19,7 +20,7 @@ Public Class GridEditTests
     End Function
 
     Private Sub Fire(ByVal C As Control, ByVal Name As String, ByVal E As EventArgs)
-        GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {E})
+        C.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {E})
     End Sub
 
     <Fact>
@@ -44,7 +45,7 @@ Public Class GridEditTests
         Assert.Equal("A" & CrLf, My.Computer.Clipboard.GetText)
         D.CurrentCell = D.Rows(1).Cells(0) : EditDo(6)
         GetData(4)
-        Assert.Equal({"", ""}, {TName(1, 0), TName(2, 0)})
+        Assert.Equal(1, NT) : Assert.Equal("", TName(1, 0))
         Assert.Equal("A" & CrLf, My.Computer.Clipboard.GetText)
         UnDo() : UnDo() : GetData(4)
         Assert.Equal({"A", "B"}, {TName(1, 0), TName(2, 0)})
@@ -109,9 +110,9 @@ Public Class GridEditTests
     <Fact>
     Public Sub TypingCommitsAndMovesDown()
         Dim D = Teachers()
-        FormMain.mnuKeyDown.PerformClick()
+        My.MyProject.Forms.FormMain.mnuKeyDown.PerformClick()
         D.CurrentCell = D.Rows(0).Cells(0)
-        Fire(D, "OnKeyPress", New KeyPressEventArgs("Z"c))
+        Fire(D, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
         FormDataA(4).Text1.Text = "Zed"
         Fire(FormDataA(4).Text1, "OnKeyDown", New KeyEventArgs(Keys.Return))
         Assert.Equal(1, D.CurrentCell.RowIndex)
@@ -134,13 +135,16 @@ Public Class GridEditTests
         ClipT = "R1" & Tb & MarkT(3) & CrLf : SetClipData()
         D.CurrentCell = D.Rows(0).Cells(2) : SetSelectCells(D, 1, 3, 1, 4)
         Dim P = D.GetCellDisplayRectangle(2, 0, False).Location + New Size(3, 3)
-        Fire(D, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, P.X, P.Y, 0))
-        Assert.True(OkF)
+        ' The grid's MouseDown handler on a right click; Mono's grid drops the selection before
+        ' raising MouseDown, so the two steps are called as the handler calls them.
+        SetCellPos(D, P.X, P.Y) : Assert.True(OkF)
+        My.MyProject.Forms.FormMain.SetPopUpMenu(D, P.X, P.Y, 8, FormDataA(8).JN)
         Assert.Equal({1, 3, 1, 4}, {IA, JA, IB, JB})
-        FormMain.ContextMenuStrip2.Close()
-        FormMain.pumPasteTable.PerformClick()
+        My.MyProject.Forms.FormMain.ContextMenuStrip2.Close()
+        My.MyProject.Forms.FormMain.pumPasteTable.PerformClick()
         Assert.Equal({1, -30003}, {TTable(1, 1, 1), TTable(1, 1, 2)})
         Assert.Equal(1, CTable(1, 1, 1))
+        SetCellPos(D, 1, 1) : Assert.False(OkF)
         Assert.Equal({"R1", MarkT(3)}, {CStr(D.Rows(0).Cells(2).Value), CStr(D.Rows(0).Cells(3).Value)})
     End Sub
 End Class

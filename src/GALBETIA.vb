@@ -684,7 +684,7 @@ pp:
 		
 	End Function
 	
-	Private Sub PushDown(ByVal C As Integer, ByVal T As Integer, ByVal D As Integer, ByVal H As Integer)
+	Public Sub PushDown(ByVal C As Integer, ByVal T As Integer, ByVal D As Integer, ByVal H As Integer)
 		
 		Push(C, T, D, H, 1)
 		

@@ -1,5 +1,0 @@
-' TEMPORARY signature for issue 9.
-Module TempTTX
-    Public Sub LoadTTX()
-    End Sub
-End Module

@@ -2,11 +2,11 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Import from the timetable program (the ファイル menu's mnuFileTT). Its .ttd, .ttm and .tt1 files are read in
-''' the stand-in layout of stubs/sample.ttd, one value a line through srReadData: a version line
-''' starting with TTXVer (free text may follow); the teacher count and names; the class count and
-''' names; the subject count and names; then for each class, weekday 1 to 7 and period 1 to 10,
-''' the number of the teacher who teaches it then (0 for none).
+''' Import from the timetable program (the ファイル menu's mnuFileTT). Its .ttd, .ttm and .tt1 files
+''' are read in the stand-in layout of stubs/sample.ttd, one value a line through srReadData: a
+''' version line starting with TTXVer (free text may follow); the teacher count and names; the
+''' class count and names; the subject count and names; then for each class, weekday 1 to 7 and
+''' period 1 to 10, the number of the teacher who teaches it then (0 for none).
 ''' </summary>
 Module TTX
 

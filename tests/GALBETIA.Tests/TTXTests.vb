@@ -1,0 +1,90 @@
+''' <summary>
+''' Import from the timetable program through the ファイル menu's two items, with stubs/sample.ttd.
+''' </summary>
+Public Class TTXTests
+    Private ReadOnly Sample As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "sample.ttd"))
+
+    <Fact>
+    Public Sub LabelImportFillsTheNameLists()
+        TestApp.Start()
+        WriteF = False
+        OpenWith(Sample)
+        My.MyProject.Forms.FormMain.mnuTTLabel.PerformClick()
+        Assert.Equal({3, 2, 3}, {NT, NC, NS})
+        Assert.Equal({"青木", "井上", "上田"}, {TName(1, 0), TName(2, 0), TName(3, 0)})
+        Assert.Equal({"1-1", "1-2"}, {CName(1, 0), CName(2, 0)})
+        Assert.Equal({"国語", "数学", "英語"}, {SName(1, 0), SName(2, 0), SName(3, 0)})
+        Assert.Equal("", FileName)
+        Assert.True(WriteF)
+    End Sub
+
+    ''' <summary>
+    ''' Teachers and rooms stand in another order than in the file, so only matching by name finds
+    ''' 1-2's Monday period 2 (青木) and 1-1's Monday period 3 (上田).
+    ''' </summary>
+    <Fact>
+    Public Sub TableImportResolvesJugyouAndKantokuCodes()
+        TestApp.Start()
+        ClearGALBETIA()
+        NT = 3 : TName(1, 0) = "上田" : TName(2, 0) = "青木" : TName(3, 0) = "井上"
+        NC = 2 : CName(1, 0) = "1-2" : CName(2, 0) = "1-1"
+        ND = 1 : DName(1, 0) = "7/1" : DName(1, 1) = "月" : DName(1, 2) = "2" : DayHour(1) = 2
+        SetDH() : SetCourse() : SetKOrder()
+        CTable(1, 1, 1) = -40102
+        CTable(2, 1, 2) = -50103
+        WriteF = False
+        OpenWith(Sample)
+        My.MyProject.Forms.FormMain.mnuTTTable.PerformClick()
+        Assert.Equal(cJugyou, TTable(2, 1, 1))
+        Assert.Equal({1, 2, 1}, {CTable(2, 1, 2), TTable(1, 1, 2), KNow(1)})
+        Assert.Equal(-40102, CTable(1, 1, 1))
+    End Sub
+
+    ''' <summary>
+    ''' A teacher number beyond the teacher count breaks the layout: nothing is imported.
+    ''' </summary>
+    <Fact>
+    Public Sub FileOffTheLayoutIsRefused()
+        TestApp.Start()
+        ClearGALBETIA()
+        Dim L = IO.File.ReadAllLines(Sample)
+        L(12) = "4"
+        FileNameTTX = IO.Path.Combine(IO.Path.GetTempPath(), "bad.ttd")
+        IO.File.WriteAllLines(FileNameTTX, L)
+        MenuNo = 1
+        Dim T = CloseNextDialog()
+        LoadTTX()
+        T.Stop()
+        Assert.False(OkF)
+        Assert.Equal(0, NT)
+    End Sub
+
+    ''' <summary>Answers the open-file dialog with Path.</summary>
+    Private Sub OpenWith(ByVal Path As String)
+        CloseNextDialog(Sub(D)
+                            For Each C As Control In D.Controls
+                                If TypeOf C Is ComboBox AndAlso CType(C, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then C.Text = Path
+                            Next
+                            CType(D.AcceptButton, Button).PerformClick()
+                        End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs Answer (by default a plain close) on the next modal dialog. Form.ActiveForm stays empty
+    ''' under Xvfb without a window manager, so the dialog is sought in Application.OpenForms.
+    ''' </summary>
+    Private Function CloseNextDialog(Optional ByVal Answer As Action(Of Form) = Nothing) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each D As Form In Application.OpenForms
+                                   If D.Modal Then
+                                       T.Stop()
+                                       If Answer Is Nothing Then D.Close() Else Answer(D)
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+End Class

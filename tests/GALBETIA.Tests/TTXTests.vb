@@ -52,7 +52,7 @@ Public Class TTXTests
         FileNameTTX = IO.Path.Combine(IO.Path.GetTempPath(), "bad.ttd")
         IO.File.WriteAllLines(FileNameTTX, L)
         MenuNo = 1
-        Dim T = CloseNextDialog()
+        Dim T = TestApp.AnswerDialog()
         LoadTTX()
         T.Stop()
         Assert.False(OkF)
@@ -61,30 +61,11 @@ Public Class TTXTests
 
     ''' <summary>Answers the open-file dialog with Path.</summary>
     Private Sub OpenWith(ByVal Path As String)
-        CloseNextDialog(Sub(D)
+        TestApp.AnswerDialog(Sub(D)
                             For Each C As Control In D.Controls
                                 If TypeOf C Is ComboBox AndAlso CType(C, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then C.Text = Path
                             Next
                             CType(D.AcceptButton, Button).PerformClick()
                         End Sub)
     End Sub
-
-    ''' <summary>
-    ''' Runs Answer (by default a plain close) on the next modal dialog. Form.ActiveForm stays empty
-    ''' under Xvfb without a window manager, so the dialog is sought in Application.OpenForms.
-    ''' </summary>
-    Private Function CloseNextDialog(Optional ByVal Answer As Action(Of Form) = Nothing) As Timer
-        Dim T As New Timer With {.Interval = 200}
-        AddHandler T.Tick, Sub()
-                               For Each D As Form In Application.OpenForms
-                                   If D.Modal Then
-                                       T.Stop()
-                                       If Answer Is Nothing Then D.Close() Else Answer(D)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        T.Start()
-        Return T
-    End Function
 End Class

@@ -10,16 +10,23 @@ Friend Module TestApp
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Answers the next modal dialog by running Answer on it once it is shown.</summary>
-    Public Sub AnswerDialog(ByVal Answer As Action(Of Form))
+    ''' <summary>
+    ''' Answers the next modal dialog by running Answer on it once it is shown (by default a plain
+    ''' close). Form.ActiveForm stays empty under Xvfb without a window manager, so the dialog is
+    ''' sought in Application.OpenForms. The caller stops the returned timer if no dialog came.
+    ''' </summary>
+    Public Function AnswerDialog(Optional ByVal Answer As Action(Of Form) = Nothing) As Timer
         Dim T As New Timer With {.Interval = 200}
         AddHandler T.Tick, Sub()
-                               Dim F As Form = Form.ActiveForm
-                               If F IsNot Nothing AndAlso F.Modal Then
-                                   T.Stop()
-                                   Answer(F)
-                               End If
+                               For Each D As Form In Application.OpenForms
+                                   If D.Modal Then
+                                       T.Stop()
+                                       If Answer Is Nothing Then D.Close() Else Answer(D)
+                                       Exit For
+                                   End If
+                               Next
                            End Sub
         T.Start()
-    End Sub
+        Return T
+    End Function
 End Module

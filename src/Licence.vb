@@ -75,14 +75,15 @@ Module Licence
     End Sub
 
     ''' <summary>
-    ''' Asks the update server for the newest version and compares it with FileVer. A newer one is
-    ''' always announced; Silent keeps quiet about being up to date and about a failed check.
+    ''' Asks the update server for the newest version (the first line of its answer) and compares
+    ''' it with FileVer. A newer one is always announced; Silent keeps quiet about being up to date
+    ''' and about a failed check.
     ''' </summary>
     Public Sub VerUp(ByVal Silent As Boolean)
         Dim V As String
         Try
             Using W As New System.Net.WebClient()
-                V = W.DownloadString(GetSetting(ProjectSubFolder, "VerUp", "Address", VerUpAddress)).Trim()
+                V = W.DownloadString(GetSetting(ProjectSubFolder, "VerUp", "Address", VerUpAddress)).Split(vbLf)(0).Trim()
             End Using
         Catch ex As Exception
             If Not Silent Then MsgOkE("最新版を確認できませんでした。" & vbCrLf & ex.Message)

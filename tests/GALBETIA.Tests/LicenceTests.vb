@@ -74,7 +74,7 @@ Public Class LicenceTests
         Dim P As String = IO.Path.Combine(IO.Path.GetTempPath(), "licence-version.txt")
         SaveSetting(ProjectSubFolder, "VerUp", "Address", New Uri(P).AbsoluteUri)
         Try
-            IO.File.WriteAllText(P, "99.01" & vbCrLf)
+            IO.File.WriteAllText(P, "99.01" & vbCrLf & "newest" & vbCrLf)
             Dim Box = AnswerBox(DialogResult.No)
             VerUp(True)
             Assert.Contains("Ver 99.01", Box())

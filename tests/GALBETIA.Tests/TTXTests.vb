@@ -2,7 +2,7 @@
 ''' Import from the timetable program through the ファイル menu's two items, with stubs/sample.ttd.
 ''' </summary>
 Public Class TTXTests
-    Private ReadOnly Sample As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "sample.ttd"))
+    Private ReadOnly Sample As String = TestApp.StubFile("sample.ttd")
 
     <Fact>
     Public Sub LabelImportFillsTheNameLists()

@@ -6,9 +6,17 @@
 ''' </summary>
 Friend Module TestApp
     Public Sub Start()
-        If Not My.MyProject.Forms.FormMain.Visible Then My.MyProject.Forms.FormMain.Show()
+        If My.MyProject.Forms.FormMain.Visible Then Exit Sub
+        ' The check for a newer version at start asks the update server's stand-in, not the vendor.
+        SaveSetting(ProjectName, "VerUp", "Address", New Uri(StubFile("version.txt")).AbsoluteUri)
+        My.MyProject.Forms.FormMain.Show()
         Application.DoEvents()
     End Sub
+
+    ''' <summary>The full path of a file in the repository's stubs folder.</summary>
+    Public Function StubFile(ByVal Name As String) As String
+        Return IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", Name))
+    End Function
 
     ''' <summary>
     ''' Answers the next modal dialog by running Answer on it once it is shown (by default a plain

@@ -44,7 +44,7 @@ Public Class DataFileTests
     End Function
 
     <Fact>
-    Public Sub SaveAndReopenFromRecentListGivesEveryTableBack()
+    Public Sub SaveAndReopenFromRecentListGivesEveryTableBackAndMovesItUp()
         TestApp.Start()
         FillData()
         FileName = Path
@@ -52,6 +52,8 @@ Public Class DataFileTests
         Assert.True(OkF)
         Assert.Equal(Path, UserFileName(1))
         Dim Saved = Cells()
+        UserFileName(2) = Path : UserFileName(1) = "other.galbetia" : NFile = Math.Max(NFile, 2)
+        My.MyProject.Forms.FormMain.SetMenuFile()
         ClearGALBETIA() : IniPara()
         Array.Clear(GName, 0, GName.Length) : Array.Clear(DayHour, 0, DayHour.Length)
         For Each A As Array In New Array() {GroupT, GroupC, CourseC, TPara, TRoomF, KAfter}
@@ -61,10 +63,11 @@ Public Class DataFileTests
         ' The unsaved-changes prompt is answered いいえ, so the changes are dropped.
         TestApp.AnswerDialog(Sub(f) f.DialogResult = DialogResult.No)
 
-        My.MyProject.Forms.FormMain.mnuFileName1.PerformClick()
+        My.MyProject.Forms.FormMain.mnuFileName2.PerformClick()
 
         Assert.True(OkF)
         Assert.Equal(Path, FileName)
+        Assert.Equal({Path, "other.galbetia"}, {UserFileName(1), UserFileName(2)})
         Assert.False(WriteF)
         Assert.Equal("前期試験", HTitle)
         Assert.Equal({1, 1, 1, 2, 2, 1, 5, 2, 4}, {NR, NG, NS, NT, NC, ND, NL, NAux, NX})

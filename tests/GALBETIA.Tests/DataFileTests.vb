@@ -7,6 +7,7 @@ Public Class DataFileTests
     ''' <summary>One course, one group, two teachers, two rooms and a day of three periods.</summary>
     Private Shared Sub FillData()
         ClearGALBETIA()
+        Array.Clear(GName, 0, GName.Length) : Array.Clear(DayHour, 0, DayHour.Length)
         IniPara()
         HTitle = "前期試験"
         NR = 1 : RName(1, 0) = "普通科" : RName(1, 1) = "普通"

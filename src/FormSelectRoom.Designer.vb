@@ -31,7 +31,6 @@
         'List1
         '
         Me.List1.IntegralHeight = False
-        Me.List1.ItemHeight = 12
         Me.List1.Location = New System.Drawing.Point(8, 8)
         Me.List1.Name = "List1"
         Me.List1.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple

@@ -77,7 +77,7 @@ Public Class AssignFormsTests
 
     ''' <summary>Table 8 not opened yet, as after an import.</summary>
     Private Shared Sub Table8Unopened()
-        FormDataA(8).Dispose() : FormDataA(8) = New FormData() : FormDataA(8).FormNo = 8
+        FormDataA(8).Close() : FormDataA(8).Dispose() : FormDataA(8) = New FormData() : FormDataA(8).FormNo = 8
     End Sub
 
     Private Shared Function Slots(ByVal T As Integer) As Integer
@@ -130,6 +130,9 @@ Public Class AssignFormsTests
     Public Sub PushPlacesChosenRoom()
         NewData()
         FormEditShow(8)
+        ' As table 8's Activated sets it; Mono under Xvfb stops raising Activated once an MDI child
+        ' was disposed (as 条件確認's test does to table 8).
+        ActiveFormDataNo = pTableT
         With FormDataA(8).DataGridView1
             .CurrentCell = .Rows(1).Cells(3)
             Main.SetPopUpMenu(FormDataA(8).DataGridView1, 0, 0, 8, NDH)

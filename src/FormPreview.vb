@@ -5,9 +5,19 @@
 Friend Class FormPreview
 	Inherits System.Windows.Forms.Form
 
+	''' <summary>The document's print controller from before the preview.</summary>
+	Private Controller As Printing.PrintController
+
 	Private Sub FormPreview_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+		' The preview puts its own controller on the document and, under Mono, leaves it there, so
+		' the one from before goes back when the dialog closes; else the print after it is only
+		' previewed again.
+		If Not Visible Then
+			PrintPreviewControl1.Document.PrintController = Controller
+			Exit Sub
+		End If
 		' The dialog is hidden, not disposed, when it closes, so each showing starts over here.
-		If Not Visible Then Exit Sub
+		Controller = PrintPreviewControl1.Document.PrintController
 		OkF = False
 		PrintPreviewControl1.StartPage = 0
 		ShowPage()

@@ -164,7 +164,7 @@ Module Print
             ' prints the counts.
             ColLeft(NDH + 1) = P
             ColLeft(NDH + 2) = P + ColWidth(NDH + 1)
-            PageN = (PB - PA + NL) \ NL * (NCB + 1)
+            PageN = ((PB - PA + NL) \ NL) * (NCB + 1)
         End If
         ' Bands vary fastest: all bands of one block of rows print before the next block.
         Ks = (PageNo - 1) Mod (NCB + 1)

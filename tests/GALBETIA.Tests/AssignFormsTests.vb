@@ -219,4 +219,67 @@ Public Class AssignFormsTests
         TCountF = True
         Assert.Equal(100, FormDataA(8).DataGridView1.Rows(0).Cells(0).Value)
     End Sub
+
+    ''' <summary>Two days of seven periods each.</summary>
+    Private Shared Sub SevenPeriods()
+        ND = 2
+        For D = 1 To ND
+            DName(D, 0) = "6/" & D : DName(D, 1) = DayName(D) : DName(D, 2) = "7" : DayHour(D) = 7
+            For H = 1 To 7
+                DataL(1, D, H) = (8 + H) & ":00" : DataL(2, D, H) = (8 + H) & ":50"
+            Next
+        Next
+        SetDH() : SetCourse() : SetTime() : SetKOrder()
+        SetDataAll()
+    End Sub
+
+    <Fact>
+    Public Sub VerifyChecksPeriodsPastTheSixth()
+        NewData() : SevenPeriods()
+        Place(1, 2, 7)
+        CTable(1, 2, 7) = 2 : TTable(2, 2, 7) = 1 : KNow(2) += 1
+        Answer(Sub(F)
+                   Dim P = DirectCast(F, FormPara)
+                   P.btnInit.PerformClick()
+                   P.chkHTot.Checked = True : P.cmbHTot.Text = "1"
+                   P.btnOK.PerformClick()
+               End Sub, CloseIt)
+        Main.mnuVerifyAll.PerformClick()
+        Assert.Equal(New Object() {ChrW(12288) & "教師2"}, My.MyProject.Forms.FormResult.List1.Items.Cast(Of Object).ToArray())
+    End Sub
+
+    ''' <summary>代入 of teacher 2 into room 1B in period 2, answering the refusal; returns its text.</summary>
+    Private Shared Function PushRefused() As String
+        Dim Msg As String = Nothing
+        FormEditShow(8)
+        ActiveFormDataNo = pTableT
+        With FormDataA(8).DataGridView1
+            .CurrentCell = .Rows(1).Cells(3)
+            Main.SetPopUpMenu(FormDataA(8).DataGridView1, 0, 0, 8, NDH)
+        End With
+        Main.ContextMenuStrip1.Close()
+        Answer(Sub(F)
+                   Dim S = DirectCast(F, FormSelect)
+                   S.List1.SelectedIndex = 1 : S.btnOK.PerformClick()
+               End Sub, Sub(F)
+                            If TypeOf F IsNot FormSure Then Msg = TestApp.BoxText(F)
+                            F.Close()
+                        End Sub)
+        Main.pumPush.PerformClick()
+        Return Msg
+    End Function
+
+    <Fact>
+    Public Sub PushRefusalNamesTheGroupAndMinutes()
+        NewData()
+        NG = 1 : GName(1, 0) = "1年" : CName(1, 2) = "1年" : CName(2, 2) = "1年" : SetGroupC()
+        ' A fixed piece, which 代入 can't move to another teacher.
+        CTable(1, 1, 1) = -2 : TTable(2, 1, 1) = -1 : KNow(2) = 1 : SetTime() : SetKOrder()
+        Array.Clear(Para(0).CheckF, 0, NPara + 1)
+        Para(0).CheckF(9) = True : Para(0).CheckV(9) = 1 : GetPara()
+        Assert.Equal("1年の監督回数が 1 回を越えるため、代入できません。", PushRefused())
+        Para(0).CheckF(9) = False : Para(0).CheckF(13) = True : Para(0).CheckV(13) = 50 : GetPara()
+        Assert.Equal("今回の監督時間が 50 分を越えるため、代入できません。", PushRefused())
+        Para(0).CheckF(13) = False : GetPara()
+    End Sub
 End Class

@@ -3,7 +3,7 @@ Public Class LicenceTests
     Private Shared Function AnswerBox(ByVal R As DialogResult) As Func(Of String)
         Dim Text As String = Nothing
         TestApp.AnswerDialog(Sub(f)
-                                 Text = CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                 Text = TestApp.BoxText(f)
                                  f.DialogResult = R
                              End Sub)
         Return Function() Text

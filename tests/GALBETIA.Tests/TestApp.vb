@@ -18,6 +18,11 @@ Friend Module TestApp
         Return IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", Name))
     End Function
 
+    ''' <summary>The text of a message box (Mono keeps it in msgbox_text).</summary>
+    Public Function BoxText(ByVal F As Form) As String
+        Return CStr(F.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F))
+    End Function
+
     ''' <summary>
     ''' Answers the next modal dialog by running Answer on it once it is shown (by default a plain
     ''' close). Form.ActiveForm stays empty under Xvfb without a window manager, so the dialog is

@@ -16,7 +16,6 @@ Public Class SlipTests
         OpenSample()
         FormEditShow(pDataT)
         Dim Old As FormData = FormDataA(pDataT)
-        ScreenFontSize = ScreenFontSize + 1
         GetType(FormMain).GetMethod("RefreshFormAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(My.MyProject.Forms.FormMain, Nothing)
         Assert.True(Old.IsDisposed)
         Assert.True(FormDataA(pDataT).Visible)
@@ -29,11 +28,13 @@ Public Class SlipTests
         DisplayTTable()
         FormEditShow(pTableT)
         With FormDataA(pTableT).DataGridView1
-            Dim Last As Integer = .ColumnCount
+            Dim Last As Integer = .ColumnCount, Old As Integer = .Columns(.ColumnCount - 1).Width
             SetKeyInt("FormDataA8", "ColWidth" & Last, 0)
             .Columns(Last - 1).Width = 77
             FormDataA(pTableT).Close()
             Assert.Equal(77, GetKeyInt("FormDataA8", "ColWidth" & Last, 0))
+            .Columns(Last - 1).Width = Old
+            FormDataA(pTableT).Close()
         End With
     End Sub
 End Class

@@ -5,8 +5,18 @@
 ''' runs against the forms and modules as the program joins them.
 ''' </summary>
 Friend Module TestApp
+    Private Started As Boolean
+
     Public Sub Start()
         If My.MyProject.Forms.FormMain.Visible Then Exit Sub
+        If Not Started Then
+            ' Each run starts as a first start: no GALBETIA.dat and no saved grid sizes of a run before.
+            IO.File.Delete(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), ProjectName, "GALBETIA.dat"))
+            For I = 1 To NFormData
+                If GetSetting(ProjectName, "FormDataA" & I, "Width", "") <> "" Then DeleteSetting(ProjectName, "FormDataA" & I)
+            Next
+            Started = True
+        End If
         ' The check for a newer version at start asks the update server's stand-in, not the vendor.
         SaveSetting(ProjectName, "VerUp", "Address", New Uri(StubFile("version.txt")).AbsoluteUri)
         My.MyProject.Forms.FormMain.Show()

@@ -13,7 +13,7 @@ Public Class VBAllTests
     Public Sub SettingsComeBackAfterRestart()
         TestApp.Start()
         Dim Dat As String = IO.Path.Combine(LocalAppDataPath, "GALBETIA.dat")
-        ScreenFontSize = 10.5
+        TitleFontSize = 10.5
         PaperKind = "A3"
         Landscape = True
         MarginTopM = 17
@@ -23,10 +23,10 @@ Public Class VBAllTests
         KamokuF = True
         Restart(Sub()
                     Assert.True(IO.File.Exists(Dat))
-                    ScreenFontSize = 9 : PaperKind = "B4" : Landscape = False : MarginTopM = 10
+                    TitleFontSize = 12 : PaperKind = "B4" : Landscape = False : MarginTopM = 10
                     NFile = 1 : UserFileName(2) = "" : KamokuF = False
                 End Sub)
-        Assert.Equal(10.5F, ScreenFontSize)
+        Assert.Equal(10.5F, TitleFontSize)
         Assert.Equal("A3", PaperKind)
         Assert.True(Landscape)
         Assert.Equal(17, MarginTopM)

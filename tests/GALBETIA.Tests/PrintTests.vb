@@ -90,8 +90,9 @@ Public Class PrintTests
         Dim Blocks As Integer = (NT + (PrintRowN - 3) \ 4 - 1) \ ((PrintRowN - 3) \ 4)
         Assert.Equal(Blocks, N)
         Assert.True(Blocks > 1)
-        ' Periods 20 wide: each day alone overflows a band, and the counts take one more.
-        KomaLen(pTableT) = 20
+        ' Periods 26 wide: even a day of three periods alone overflows a band, whatever the width of
+        ' the name column, and the counts take one more.
+        KomaLen(pTableT) = 26
         Assert.Equal(Blocks * (ND + 1), DrawPages(pTableT))
         Assert.Equal(Blocks * (ND + 1), PageN)
         KamokuF = False : JikokuF = False : KomaLenF(pTableT) = False

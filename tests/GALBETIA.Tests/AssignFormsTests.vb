@@ -126,9 +126,8 @@ Public Class AssignFormsTests
         Assert.Equal(MarkColor, FormDataA(8).DataGridView1.Rows(1).Cells(2).Style.BackColor)
     End Sub
 
-    <Fact>
-    Public Sub PushPlacesChosenRoom()
-        NewData()
+    ''' <summary>The right-click menu of table 8 at teacher 2, period 2, as 代入 starts from it.</summary>
+    Private Shared Sub PopUpAtTeacher2Period2()
         FormEditShow(8)
         ' As table 8's Activated sets it; Mono under Xvfb stops raising Activated once an MDI child
         ' was disposed (as 条件確認's test does to table 8).
@@ -138,6 +137,12 @@ Public Class AssignFormsTests
             Main.SetPopUpMenu(FormDataA(8).DataGridView1, 0, 0, 8, NDH)
         End With
         Main.ContextMenuStrip1.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PushPlacesChosenRoom()
+        NewData()
+        PopUpAtTeacher2Period2()
         Dim Rooms As Object() = Nothing
         Answer(Sub(F)
                    Dim S = DirectCast(F, FormSelect)
@@ -251,13 +256,7 @@ Public Class AssignFormsTests
     ''' <summary>代入 of teacher 2 into room 1B in period 2, answering the refusal; returns its text.</summary>
     Private Shared Function PushRefused() As String
         Dim Msg As String = Nothing
-        FormEditShow(8)
-        ActiveFormDataNo = pTableT
-        With FormDataA(8).DataGridView1
-            .CurrentCell = .Rows(1).Cells(3)
-            Main.SetPopUpMenu(FormDataA(8).DataGridView1, 0, 0, 8, NDH)
-        End With
-        Main.ContextMenuStrip1.Close()
+        PopUpAtTeacher2Period2()
         Answer(Sub(F)
                    Dim S = DirectCast(F, FormSelect)
                    S.List1.SelectedIndex = 1 : S.btnOK.PerformClick()

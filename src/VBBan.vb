@@ -49,16 +49,8 @@ Module VBBan
 
     ''' <summary>Appends rows PA to PB of the active data grid to ClipT, cells split by Tab, rows ended by CRLF.</summary>
     Public Sub ClipData()
-        Dim I, J As Integer
-        With FormDataA(MenuNo).DataGridView1
-            For I = PA To PB
-                For J = 1 To .ColumnCount
-                    If J > 1 Then ClipT = ClipT & vbTab
-                    ClipT = ClipT & CStr(.Rows(I - 1).Cells(J - 1).Value)
-                Next
-                ClipT = ClipT & vbCrLf
-            Next
-        End With
+        Dim D As DataGridView = FormDataA(MenuNo).DataGridView1
+        ClipT = ClipT & GetBlockData(D, PA, 1, PB, D.ColumnCount)
     End Sub
 
     ''' <summary>Draws T in the printer font with its top left corner at X, Y.</summary>

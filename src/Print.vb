@@ -170,7 +170,7 @@ Module Print
         Ks = (PageNo - 1) Mod (NCB + 1)
         Day1 = D1(Ks)
         Day2 = D2(Ks)
-        W = (PageNo - 1) \ (NCB + 1) * NL + PA
+        W = ((PageNo - 1) \ (NCB + 1)) * NL + PA
         [Wend] = W + NL - 1
         If [Wend] >= PB Then [Wend] = PB
         GY = MarginHead

@@ -25,12 +25,12 @@ Public Class PrintTests
     ''' <summary>
     ''' Prints table P as FormPrint's PrintDocument1 does (PageNo 1 at BeginPrint, then SetPrint and
     ''' PrintTTM for each page), every page on a blank A4 bitmap of 100 dpi, a pixel being 1/100 inch.
-    ''' Returns the number of pages; each must have ink.
+    ''' Returns the number of pages; each must have ink. Pages gets a hash of each page's pixels.
     ''' </summary>
-    Private Shared Function DrawPages(ByVal P As Integer) As Integer
+    Private Shared Function DrawPages(ByVal P As Integer, Optional ByVal Pages As List(Of String) = Nothing, Optional ByVal From As Integer = 1) As Integer
         Dim N As Integer
         MenuNo = P : ActiveFormDataNo = P
-        PA = 1 : PB = FormDataA(P).NE
+        PA = From : PB = FormDataA(P).NE
         PaperSize = New PaperSize("A4", 827, 1169)
         SetPage()
         Dim M As New Rectangle(MarginLeft, MarginTop, 827 - MarginLeft - MarginRight, 1169 - MarginTop - MarginBottom)
@@ -49,6 +49,7 @@ Public Class PrintTests
                     Runtime.InteropServices.Marshal.Copy(D.Scan0, A, 0, A.Length)
                     B.UnlockBits(D)
                     Assert.Contains(A, Function(X) X < 128)
+                    Pages?.Add(Convert.ToBase64String(Security.Cryptography.MD5.Create().ComputeHash(A)))
                 Loop While PrinterObject.HasMorePages
             End Using
         End Using
@@ -116,6 +117,22 @@ Public Class PrintTests
         Main.mnuTableC.PerformClick()
         Assert.Equal(((NX + NL - 1) \ NL) * ND, DrawPages(pTableC))
         Assert.Equal(NDH, FormDataA(pTableC).DataGridView1.ColumnCount)
+        KomaLenF(pTableC) = False
+    End Sub
+
+    <Fact>
+    Public Sub RoomTablePagesAfterTheFirstBlockPrintTheLaterRows()
+        OpenSample(130, 140)
+        HPageF = False : GetHeader()
+        KomaLenF(pTableC) = True : KomaLen(pTableC) = 20
+        Main.mnuTableC.PerformClick()
+        Dim Pages As New List(Of String), Later As New List(Of String)
+        DrawPages(pTableC, Pages)
+        ' The pages after the first block of rows are those of a job that starts at the second block.
+        Dim NL As Integer = PrintRowN - 3
+        Assert.True(NX > NL)
+        DrawPages(pTableC, Later, NL + 1)
+        Assert.Equal(Later, Pages.Skip(ND))
         KomaLenF(pTableC) = False
     End Sub
 

@@ -8,6 +8,12 @@ Module VBBan
     Public PaperSize As Printing.PaperSize
 
     Private PrintFont As Font
+    ''' <summary>
+    ''' 0.72 where Mono prints a page: its DrawString draws in points (1/72 inch) the place and the size
+    ''' that the page and MeasureString have in 1/100 inch. Else 1. DrawFont is PrintFont so scaled.
+    ''' </summary>
+    Private TextScale As Single
+    Private DrawFont As Font
 
     ''' <summary>
     ''' Prints rows PA to PB of a data grid: its name T, the column titles over the rows, and the row
@@ -55,7 +61,7 @@ Module VBBan
 
     ''' <summary>Draws T in the printer font with its top left corner at X, Y.</summary>
     Public Sub PrintG(ByVal X As Single, ByVal Y As Single, ByVal T As String)
-        PrinterObject.Graphics.DrawString(T, PrintFont, Brushes.Black, X, Y)
+        PrinterObject.Graphics.DrawString(T, DrawFont, Brushes.Black, X * TextScale, Y * TextScale)
     End Sub
 
     ''' <summary>
@@ -67,8 +73,8 @@ Module VBBan
         Dim Y As Single = MarginHead - TitleHeight
         Dim S As String = HText
         If HTitleF Then
-            Using F As New Font(TitleFontName, TitleFontSize)
-                PrinterObject.Graphics.DrawString(HTitle, F, Brushes.Black, MarginLeft, Y)
+            Using F As New Font(TitleFontName, TitleFontSize * TextScale)
+                PrinterObject.Graphics.DrawString(HTitle, F, Brushes.Black, MarginLeft * TextScale, Y * TextScale)
             End Using
         End If
         If HPageF Then S = Trim(S & "  " & PageNo & "/" & PageN)
@@ -111,7 +117,9 @@ Module VBBan
             HX = D.DefaultPageSettings.HardMarginX
             HY = D.DefaultPageSettings.HardMarginY
         End If
+        TextScale = If(Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing, 0.72F, 1.0F)
         PrintFont = New Font(PrinterFontName, PrinterFontSize)
+        DrawFont = New Font(PrinterFontName, PrinterFontSize * TextScale)
         PrintCharH = PrintFont.GetHeight(100)
         With PrinterObject.Graphics
             PrintCharW = .MeasureString("AA", PrintFont).Width - .MeasureString("A", PrintFont).Width

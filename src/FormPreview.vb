@@ -16,10 +16,12 @@ Friend Class FormPreview
 			PrintPreviewControl1.Document.PrintController = Controller
 			Exit Sub
 		End If
-		' The dialog is hidden, not disposed, when it closes, so each showing starts over here.
+		' The dialog is hidden, not disposed, when it closes, so each showing starts over here, and
+		' the pages are drawn again (under Mono a new Document alone leaves the old pages).
 		Controller = PrintPreviewControl1.Document.PrintController
 		OkF = False
 		PrintPreviewControl1.StartPage = 0
+		PrintPreviewControl1.InvalidatePreview()
 		ShowPage()
 	End Sub
 

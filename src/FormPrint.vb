@@ -105,9 +105,9 @@ Class FormPrint
 
 		For Each PageSize In PrintDocument1.PrinterSettings.PaperSizes
 			cmbPaperSize.Items.Add(PageSize)
-			' The size is matched by the name of its Kind, as GetOption stores it. If several
-			' match, the last one stays selected.
-			If PageSize.Kind.ToString = PaperKind Then
+			' The size is matched by the name of its Kind, or by its PaperName where the Kind is
+			' Custom, as GetOption stores it. If several match, the last one stays selected.
+			If If(PageSize.Kind = Printing.PaperKind.Custom, PageSize.PaperName, PageSize.Kind.ToString) = PaperKind Then
 				cmbPaperSize.SelectedIndex = cmbPaperSize.Items.Count - 1
 			End If
 		Next PageSize
@@ -338,9 +338,10 @@ Class FormPrint
 		End With
 
 		PrinterName = cmbPrinterName.Text
-		' PaperKind is kept as the Kind name, and the next load matches sizes on that name.
+		' PaperKind is kept as the Kind name (the PaperName where the Kind is Custom, as Mono reports
+		' most sizes), and the next load matches sizes on that name.
 		PaperSize = cmbPaperSize.SelectedItem
-		PaperKind = PaperSize.Kind.ToString
+		PaperKind = If(PaperSize.Kind = Printing.PaperKind.Custom, PaperSize.PaperName, PaperSize.Kind.ToString)
 		If optLand.Checked = True Then
 			Landscape = True
 		Else

@@ -2551,7 +2551,7 @@ pp:
                     End If
                 ElseIf (t <= -30000 Or t = 0) And P = 0 Then
                     i2 = FindTop(C, D, H)
-                    i1 = ETable(C, D, H)
+                    i1 = ETable(C, D, i2)
                     For i = i2 To i2 + i1
                         HC = HC + 1
                         WS = WS & SetInt6(C, D, i, P, t, ETable(C, D, i))

@@ -172,6 +172,22 @@ Public Class AssignFormsTests
     End Sub
 
     <Fact>
+    Public Sub ClearFromLaterHourOfJoinedRoomClearsTheSpan()
+        NewData()
+        FormEditShow(9)
+        IA = 1 : IB = 1 : JA = 1 : JB = 2
+        Main.pumSuppC1.PerformClick()
+        ' 1A's second hour with 1B's, as a selection that offers 解除.
+        IB = 2 : JA = 2
+        Dim T = TestApp.AnswerDialog()
+        Main.pumSuppCCancel.PerformClick()
+        T.Stop()
+        Assert.Equal({0, 0}, {ETable(1, 1, 1), ETable(1, 1, 2)})
+        Main.mnuUndo.PerformClick()
+        Assert.Equal({1, -1}, {ETable(1, 1, 1), ETable(1, 1, 2)})
+    End Sub
+
+    <Fact>
     Public Sub TeacherRoomsWrittenAsCommaList()
         NewData()
         FormEditShow(4)

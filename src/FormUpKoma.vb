@@ -56,7 +56,7 @@ Friend Class FormUpKoma
         SetFormOder(cFormUpKoma)
     End Sub
 
-    Private Sub FormUpKoma_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub FormUpKoma_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         SaveForm(Me, Nothing)
         ' Written under the same keys that Load reads, so widths the user drags carry over to the
         ' next opening.

@@ -99,6 +99,22 @@ Public Class AssignFormsTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheUnplacedListKeepsItsColumnWidth()
+        NewData()
+        UsableB = True
+        TTable(2, 1, 1) = -30003 : TTable(3, 1, 1) = -30003 : TTable(4, 1, 1) = -30003
+        Answer(Sub(F) DirectCast(F, FormAssignPause).btnOK.PerformClick(), NowN1, CloseIt)
+        Main.mnuTryAll.PerformClick()
+        ' One wider than it opened, that is than the width saved last.
+        Dim W = My.MyProject.Forms.FormUpKoma.DataGridView1.Columns(2).Width + 1
+        My.MyProject.Forms.FormUpKoma.DataGridView1.Columns(2).Width = W
+        Dim T = TestApp.AnswerDialog()
+        My.MyProject.Forms.FormUpKoma.Close()
+        T.Stop()
+        Assert.Equal(W, GetKeyInt("FormUpKoma", "ColWidth3", 0))
+    End Sub
+
+    <Fact>
     Public Sub VerifyListsTeacherOverLimitAndMarksTable8()
         NewData()
         Place(1, 2, 1) : Place(1, 2, 2) : Place(2, 3, 1) : Place(2, 3, 2)

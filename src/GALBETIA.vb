@@ -3292,6 +3292,7 @@ pp:
 		Dim i, j, k As Integer
 		
 		Array.Clear(RName, 0, RName.Length)
+		Array.Clear(GName, 0, GName.Length)
 		Array.Clear(SName, 0, SName.Length)
 		Array.Clear(TName, 0, TName.Length)
 		Array.Clear(CName, 0, CName.Length)
@@ -3314,11 +3315,14 @@ pp:
         Next
 
         NR = 0
+		NG = 0
 		NS = 0
 		NT = 0
 		NC = 0
 		ND = 0
 		NL = 0
+		HTitle = ""
+		MakedF = False
 		' Label of time group 0, used in CheckTime messages.
 		RName(0, 1) = "共通"
 

@@ -19,6 +19,22 @@ Public Class TTXTests
     End Sub
 
     ''' <summary>
+    ''' After an assignment on a set with groups and a title, the imported set has none of them,
+    ''' so the trial edition may save it.
+    ''' </summary>
+    <Fact>
+    Public Sub LabelImportAfterAssignmentLeavesNoAssignmentGroupsOrTitle()
+        TestApp.Start()
+        WriteF = False
+        MakedF = True : HTitle = "前期中間考査" : NG = 1 : GName(1, 0) = "1年"
+        OpenWith(Sample)
+        My.MyProject.Forms.FormMain.mnuTTLabel.PerformClick()
+        Assert.False(MakedF)
+        Assert.Equal(0, NG)
+        Assert.Equal("", HTitle & GName(1, 0))
+    End Sub
+
+    ''' <summary>
     ''' Teachers and rooms stand in another order than in the file, so only matching by name finds
     ''' 1-2's Monday period 2 (青木) and 1-1's Monday period 3 (上田).
     ''' </summary>

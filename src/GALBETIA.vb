@@ -3239,6 +3239,9 @@ pp:
         Catch
             srClose()
             MsgOkE(ErrorToString)
+            ' What was read is dropped: an empty, unnamed data set is held and shown instead.
+            ClearGALBETIA() : SetDH() : FileName = "" : WriteF = False
+            SetMainCaption() : SetDataAll()
             OkF = False
             Exit Sub
         End Try

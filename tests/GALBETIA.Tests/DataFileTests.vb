@@ -100,7 +100,7 @@ Public Class DataFileTests
     End Sub
 
     <Fact>
-    Public Sub CutOffFileIsRefused()
+    Public Sub CutOffFileIsRefusedAndNotOverwritten()
         TestApp.Start()
         FillData()
         FileName = Path
@@ -108,6 +108,7 @@ Public Class DataFileTests
         Dim Lines = IO.File.ReadAllLines(Path)
         ReDim Preserve Lines(Lines.Length \ 2)
         IO.File.WriteAllLines(Path, Lines)
+        Dim Cut = IO.File.ReadAllText(Path)
         Dim Message As String = Nothing
         Dim T = TestApp.AnswerDialog(Sub(f)
                                          Message = f.Text
@@ -120,5 +121,10 @@ Public Class DataFileTests
         T.Stop()
         Assert.False(OkF)
         Assert.Equal(AppName, Message)
+        ' 上書き保存 asks for a name, answered キャンセル, instead of writing what was read.
+        T = TestApp.AnswerDialog()
+        My.MyProject.Forms.FormMain.mnuFileSave.PerformClick()
+        T.Stop()
+        Assert.Equal(Cut, IO.File.ReadAllText(Path))
     End Sub
 End Class

@@ -2551,7 +2551,7 @@ pp:
                     End If
                 ElseIf (t <= -30000 Or t = 0) And P = 0 Then
                     i2 = FindTop(C, D, H)
-                    i1 = ETable(C, D, H)
+                    i1 = ETable(C, D, i2)
                     For i = i2 To i2 + i1
                         HC = HC + 1
                         WS = WS & SetInt6(C, D, i, P, t, ETable(C, D, i))
@@ -3239,6 +3239,9 @@ pp:
         Catch
             srClose()
             MsgOkE(ErrorToString)
+            ' What was read is dropped: an empty, unnamed data set is held and shown instead.
+            ClearGALBETIA() : SetDH() : FileName = "" : WriteF = False
+            SetMainCaption() : SetDataAll()
             OkF = False
             Exit Sub
         End Try
@@ -3292,6 +3295,7 @@ pp:
 		Dim i, j, k As Integer
 		
 		Array.Clear(RName, 0, RName.Length)
+		Array.Clear(GName, 0, GName.Length)
 		Array.Clear(SName, 0, SName.Length)
 		Array.Clear(TName, 0, TName.Length)
 		Array.Clear(CName, 0, CName.Length)
@@ -3314,11 +3318,14 @@ pp:
         Next
 
         NR = 0
+		NG = 0
 		NS = 0
 		NT = 0
 		NC = 0
 		ND = 0
 		NL = 0
+		HTitle = ""
+		MakedF = False
 		' Label of time group 0, used in CheckTime messages.
 		RName(0, 1) = "共通"
 

@@ -99,6 +99,22 @@ Public Class AssignFormsTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheUnplacedListKeepsItsColumnWidth()
+        NewData()
+        UsableB = True
+        TTable(2, 1, 1) = -30003 : TTable(3, 1, 1) = -30003 : TTable(4, 1, 1) = -30003
+        Answer(Sub(F) DirectCast(F, FormAssignPause).btnOK.PerformClick(), NowN1, CloseIt)
+        Main.mnuTryAll.PerformClick()
+        ' One wider than it opened, that is than the width saved last.
+        Dim W = My.MyProject.Forms.FormUpKoma.DataGridView1.Columns(2).Width + 1
+        My.MyProject.Forms.FormUpKoma.DataGridView1.Columns(2).Width = W
+        Dim T = TestApp.AnswerDialog()
+        My.MyProject.Forms.FormUpKoma.Close()
+        T.Stop()
+        Assert.Equal(W, GetKeyInt("FormUpKoma", "ColWidth3", 0))
+    End Sub
+
+    <Fact>
     Public Sub VerifyListsTeacherOverLimitAndMarksTable8()
         NewData()
         Place(1, 2, 1) : Place(1, 2, 2) : Place(2, 3, 1) : Place(2, 3, 2)
@@ -169,6 +185,22 @@ Public Class AssignFormsTests
         Assert.Equal(New Object() {"自動", "火３", 71}, Rows)
         Assert.Equal(-50203, CTable(1, 1, 1))
         Assert.Equal(-50203, CTable(2, 1, 2))
+    End Sub
+
+    <Fact>
+    Public Sub ClearFromLaterHourOfJoinedRoomClearsTheSpan()
+        NewData()
+        FormEditShow(9)
+        IA = 1 : IB = 1 : JA = 1 : JB = 2
+        Main.pumSuppC1.PerformClick()
+        ' 1A's second hour with 1B's, as a selection that offers 解除.
+        IB = 2 : JA = 2
+        Dim T = TestApp.AnswerDialog()
+        Main.pumSuppCCancel.PerformClick()
+        T.Stop()
+        Assert.Equal({0, 0}, {ETable(1, 1, 1), ETable(1, 1, 2)})
+        Main.mnuUndo.PerformClick()
+        Assert.Equal({1, -1}, {ETable(1, 1, 1), ETable(1, 1, 2)})
     End Sub
 
     <Fact>

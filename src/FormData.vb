@@ -437,8 +437,9 @@ Friend Class FormData
 
         If KeyCode = Keys.Return Then
             ' The edit box is placed over the cell's display rectangle, so nothing opens for a
-            ' cell that is scrolled out of view.
-            If DataGridView1.CurrentCell.Displayed Then
+            ' cell that is scrolled out of view (Mono's Cell.Displayed is always False; its row's
+            ' and column's are right).
+            If DataGridView1.CurrentRow.Displayed And DataGridView1.CurrentCell.OwningColumn.Displayed Then
                 SetText()
             End If
             ' Suppressed so that Enter opens the editor without the grid also moving down a row.
@@ -456,7 +457,7 @@ Friend Class FormData
         ' Only printable characters start an edit. The typed character becomes the first character
         ' of the new text.
         If Asc_Renamed > 31 Then
-            If DataGridView1.CurrentCell.Displayed Then
+            If DataGridView1.CurrentRow.Displayed And DataGridView1.CurrentCell.OwningColumn.Displayed Then
                 SetText(Asc_Renamed)
             End If
         End If

@@ -310,6 +310,8 @@ Partial Module VBAll
             .AllowUserToDeleteRows = False
             .AllowUserToResizeRows = False
             .EditMode = DataGridViewEditMode.EditProgrammatically
+            ' Mono ignores EditProgrammatically; ReadOnly keeps its own cell editor shut.
+            .ReadOnly = True
         End With
     End Sub
 

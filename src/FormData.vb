@@ -354,9 +354,13 @@ Friend Class FormData
             SetCellPos(DataGridView1, X, Y)
             ' The popup menu opens only when SetCellPos sets OkF.
             If OkF = False Then Exit Sub
-            Activate()
+            ' Under Mono, Activate on the active child moves the focus and Leave clears the selection.
+            If FormMain.ActiveMdiChild IsNot Me Then Activate()
             DataGridView1.Select()
             FormMain.SetPopUpMenu(DataGridView1, X, Y, FormNo, JN)
+            ' Mono's grid then selects the clicked cell alone; the block is selected again after it.
+            Dim RowF As Boolean = CheckSelectRow(DataGridView1)
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then BeginInvoke(New MethodInvoker(Sub() SetSelectDGV(DataGridView1, IA, JA, IB, JB, RowF)))
         End If
     End Sub
 	

@@ -135,10 +135,7 @@ Public Class GridEditTests
         ClipT = "R1" & Tb & MarkT(3) & CrLf : SetClipData()
         D.CurrentCell = D.Rows(0).Cells(2) : SetSelectCells(D, 1, 3, 1, 4)
         Dim P = D.GetCellDisplayRectangle(2, 0, False).Location + New Size(3, 3)
-        ' The grid's MouseDown handler on a right click; Mono's grid drops the selection before
-        ' raising MouseDown, so the two steps are called as the handler calls them.
-        SetCellPos(D, P.X, P.Y) : Assert.True(OkF)
-        My.MyProject.Forms.FormMain.SetPopUpMenu(D, P.X, P.Y, 8, FormDataA(8).JN)
+        Fire(D, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, P.X, P.Y, 0))
         Assert.Equal({1, 3, 1, 4}, {IA, JA, IB, JB})
         My.MyProject.Forms.FormMain.ContextMenuStrip2.Close()
         My.MyProject.Forms.FormMain.pumPasteTable.PerformClick()

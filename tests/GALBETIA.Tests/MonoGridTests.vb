@@ -5,6 +5,8 @@ Imports System.Reflection
 ''' handlers (Mono's DataGridView raises the program's events and then does its own work).
 ''' </summary>
 Public Class MonoGridTests
+    Private ReadOnly FM As FormMain = My.MyProject.Forms.FormMain
+
     Private Sub Fire(ByVal C As Control, ByVal Name As String, ByVal E As EventArgs)
         C.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {E.GetType()}, Nothing).Invoke(C, {E})
     End Sub
@@ -45,5 +47,13 @@ Public Class MonoGridTests
         Assert.True(F.Text1.Focused) : Assert.Equal("R1", F.Text1.Text)
         F.GetText() : GetData(5)
         Assert.Equal({"R1", "R2", "R3", "S"}, {CName(1, 0), CName(2, 0), CName(3, 0), CName(4, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub RightClickOnASelectedBlockActsOnTheBlock()
+        Dim D = Rooms().DataGridView1
+        SetSelectCells(D, 1, 1, 2, 1) : Click(D, MouseButtons.Right, 1, 0)
+        FM.ContextMenuStrip1.Close() : FM.pumCopy.PerformClick()
+        Assert.Equal("R1" & vbCrLf & "R2" & vbCrLf, My.Computer.Clipboard.GetText)
     End Sub
 End Class

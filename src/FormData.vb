@@ -236,6 +236,14 @@ Friend Class FormData
         GetData(FormNo)
         ActiveFormDataNo = 0
     End Sub
+
+    Private Sub DataGridView1_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView1.GotFocus
+        ' Mono raises Activated, and the Deactivate of the grid behind, only now and then when an open
+        ' grid comes to the front; its grid gets the focus each time.
+        If ActiveFormDataNo = FormNo Then Exit Sub
+        If ActiveFormDataNo > 0 Then FormDataA(ActiveFormDataNo).FormData_Deactivate(Nothing, Nothing)
+        FormData_Activated(Nothing, Nothing)
+    End Sub
 	
     Sub SetComboAll()
         Select Case FormNo

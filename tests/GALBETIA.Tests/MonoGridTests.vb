@@ -56,4 +56,14 @@ Public Class MonoGridTests
         FM.ContextMenuStrip1.Close() : FM.pumCopy.PerformClick()
         Assert.Equal("R1" & vbCrLf & "R2" & vbCrLf, My.Computer.Clipboard.GetText)
     End Sub
+
+    <Fact>
+    Public Sub AGridBroughtForwardAgainIsTheActiveOne()
+        ' ActiveFormDataNo is the grid GetForm, the 編集 menu and table 8's pop-up act on.
+        Rooms()
+        For Each P In {6, 4, 5, 6, 4, 5}
+            FormEditShow(P) : Application.DoEvents()
+            Assert.Equal(P, ActiveFormDataNo)
+        Next
+    End Sub
 End Class

@@ -312,6 +312,10 @@ Partial Module VBAll
             .EditMode = DataGridViewEditMode.EditProgrammatically
             ' Mono ignores EditProgrammatically; ReadOnly keeps its own cell editor shut.
             .ReadOnly = True
+            ' Mono fixes these fonts when the grid is made, so they take the grid's font here.
+            .DefaultCellStyle.Font = .Font
+            .ColumnHeadersDefaultCellStyle.Font = .Font
+            .RowHeadersDefaultCellStyle.Font = .Font
         End With
     End Sub
 

@@ -66,4 +66,21 @@ Public Class MonoGridTests
             Assert.Equal(P, ActiveFormDataNo)
         Next
     End Sub
+
+    <Fact>
+    Public Sub TheScreenFontReachesTheCellsAndHeaders()
+        Rooms()
+        Dim Size = ScreenFontSize
+        Dim Refresh = Sub()
+                          FM.GetType().GetMethod("SetScreenFont", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FM, Nothing)
+                          FM.GetType().GetMethod("RefreshFormAll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(FM, Nothing)
+                      End Sub
+        Try
+            ScreenFontSize = 14 : Refresh()
+            Dim D = FormDataA(5).DataGridView1
+            Assert.Equal({14.0F, 14.0F, 14.0F}, {D.Rows(0).Cells(0).InheritedStyle.Font.Size, D.Columns(0).HeaderCell.InheritedStyle.Font.Size, D.Rows(0).HeaderCell.InheritedStyle.Font.Size})
+        Finally
+            ScreenFontSize = Size : Refresh()
+        End Try
+    End Sub
 End Class

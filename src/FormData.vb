@@ -236,6 +236,14 @@ Friend Class FormData
         GetData(FormNo)
         ActiveFormDataNo = 0
     End Sub
+
+    Private Sub DataGridView1_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView1.GotFocus
+        ' Mono raises Activated, and the Deactivate of the grid behind, only now and then when an open
+        ' grid comes to the front; its grid gets the focus each time.
+        If ActiveFormDataNo = FormNo Then Exit Sub
+        If ActiveFormDataNo > 0 Then FormDataA(ActiveFormDataNo).FormData_Deactivate(Nothing, Nothing)
+        FormData_Activated(Nothing, Nothing)
+    End Sub
 	
     Sub SetComboAll()
         Select Case FormNo
@@ -354,9 +362,13 @@ Friend Class FormData
             SetCellPos(DataGridView1, X, Y)
             ' The popup menu opens only when SetCellPos sets OkF.
             If OkF = False Then Exit Sub
-            Activate()
+            ' Under Mono, Activate on the active child moves the focus and Leave clears the selection.
+            If FormMain.ActiveMdiChild IsNot Me Then Activate()
             DataGridView1.Select()
             FormMain.SetPopUpMenu(DataGridView1, X, Y, FormNo, JN)
+            ' Mono's grid then selects the clicked cell alone; the block is selected again after it.
+            Dim RowF As Boolean = CheckSelectRow(DataGridView1)
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then BeginInvoke(New MethodInvoker(Sub() SetSelectDGV(DataGridView1, IA, JA, IB, JB, RowF)))
         End If
     End Sub
 	
@@ -437,8 +449,9 @@ Friend Class FormData
 
         If KeyCode = Keys.Return Then
             ' The edit box is placed over the cell's display rectangle, so nothing opens for a
-            ' cell that is scrolled out of view.
-            If DataGridView1.CurrentCell.Displayed Then
+            ' cell that is scrolled out of view (Mono's Cell.Displayed is always False; its row's
+            ' and column's are right).
+            If DataGridView1.CurrentRow.Displayed And DataGridView1.CurrentCell.OwningColumn.Displayed Then
                 SetText()
             End If
             ' Suppressed so that Enter opens the editor without the grid also moving down a row.
@@ -456,7 +469,7 @@ Friend Class FormData
         ' Only printable characters start an edit. The typed character becomes the first character
         ' of the new text.
         If Asc_Renamed > 31 Then
-            If DataGridView1.CurrentCell.Displayed Then
+            If DataGridView1.CurrentRow.Displayed And DataGridView1.CurrentCell.OwningColumn.Displayed Then
                 SetText(Asc_Renamed)
             End If
         End If

@@ -105,9 +105,9 @@ Class FormPrint
 
 		For Each PageSize In PrintDocument1.PrinterSettings.PaperSizes
 			cmbPaperSize.Items.Add(PageSize)
-			' The size is matched by the name of its Kind, or by its PaperName where the Kind is
-			' Custom, as GetOption stores it. If several match, the last one stays selected.
-			If If(PageSize.Kind = Printing.PaperKind.Custom, PageSize.PaperName, PageSize.Kind.ToString) = PaperKind Then
+			' The size is matched on the name GetOption stores (PaperKey). If several match, the last
+			' one stays selected.
+			If PaperKey(PageSize) = PaperKind Then
 				cmbPaperSize.SelectedIndex = cmbPaperSize.Items.Count - 1
 			End If
 		Next PageSize
@@ -116,6 +116,11 @@ Class FormPrint
 			cmbPaperSize.SelectedIndex = 0
 		End If
 	End Sub
+
+	''' <summary>The name of a size's Kind, or its PaperName where the Kind is Custom (as Mono reports most sizes).</summary>
+	Private Function PaperKey(ByVal P As PaperSize) As String
+		Return If(P.Kind = Printing.PaperKind.Custom, P.PaperName, P.Kind.ToString)
+	End Function
 
 	Private Sub chkKamoku_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkKamoku.CheckedChanged
 		chkKamokuKan.Enabled = chkKamoku.Checked
@@ -338,10 +343,9 @@ Class FormPrint
 		End With
 
 		PrinterName = cmbPrinterName.Text
-		' PaperKind is kept as the Kind name (the PaperName where the Kind is Custom, as Mono reports
-		' most sizes), and the next load matches sizes on that name.
+		' PaperKind is kept as PaperKey, and the next load matches sizes on that name.
 		PaperSize = cmbPaperSize.SelectedItem
-		PaperKind = If(PaperSize.Kind = Printing.PaperKind.Custom, PaperSize.PaperName, PaperSize.Kind.ToString)
+		PaperKind = PaperKey(PaperSize)
 		If optLand.Checked = True Then
 			Landscape = True
 		Else

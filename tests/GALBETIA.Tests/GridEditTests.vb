@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The edit jobs of the data grids (EditDo, UnDo, ReDo, typing) and the table paste, run on the
 ''' program's own FormDataA grids; the data arrays are read back through GetData.
@@ -18,10 +16,6 @@ Public Class GridEditTests
         ActiveFormDataNo = 4
         Return FormDataA(4).DataGridView1
     End Function
-
-    Private Sub Fire(ByVal C As Control, ByVal Name As String, ByVal E As EventArgs)
-        C.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {E})
-    End Sub
 
     <Fact>
     Public Sub CopyPasteBlockAddsTeachersAndUndoRedo()

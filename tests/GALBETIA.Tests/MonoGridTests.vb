@@ -7,10 +7,6 @@ Imports System.Reflection
 Public Class MonoGridTests
     Private ReadOnly FM As FormMain = My.MyProject.Forms.FormMain
 
-    Private Sub Fire(ByVal C As Control, ByVal Name As String, ByVal E As EventArgs)
-        C.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {E.GetType()}, Nothing).Invoke(C, {E})
-    End Sub
-
     Private Sub Click(ByVal D As DataGridView, ByVal B As MouseButtons, ByVal R As Integer, ByVal C As Integer)
         Dim P = D.GetCellDisplayRectangle(C, R, False).Location + New Size(3, 3)
         Fire(D, "OnMouseDown", New MouseEventArgs(B, 1, P.X, P.Y, 0))

@@ -28,6 +28,11 @@ Friend Module TestApp
         Return IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", Name))
     End Function
 
+    ''' <summary>Raises a control's own On… handler for event E, as the control does on input.</summary>
+    Public Sub Fire(ByVal C As Control, ByVal Name As String, ByVal E As EventArgs)
+        C.GetType().GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {E.GetType()}, Nothing).Invoke(C, {E})
+    End Sub
+
     ''' <summary>The text of a message box (Mono keeps it in msgbox_text).</summary>
     Public Function BoxText(ByVal F As Form) As String
         Return CStr(F.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F))

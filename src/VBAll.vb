@@ -316,6 +316,9 @@ Partial Module VBAll
             .DefaultCellStyle.Font = .Font
             .ColumnHeadersDefaultCellStyle.Font = .Font
             .RowHeadersDefaultCellStyle.Font = .Font
+            ' The rows get the height .NET gives them; Mono keeps the template's first height and
+            ' draws no text that does not fit.
+            .RowTemplate.Height = .Font.Height + 9
         End With
     End Sub
 

@@ -19,6 +19,9 @@ Friend Class FormPreview
 		' The dialog is hidden, not disposed, when it closes, so each showing starts over here, and
 		' the pages are drawn again (under Mono a new Document alone leaves the old pages).
 		Controller = PrintPreviewControl1.Document.PrintController
+		' Mono's preview keeps a controller with a status dialog (as its PrintDialog leaves) and so
+		' prints instead; it replaces a plain one with its own.
+		PrintPreviewControl1.Document.PrintController = New Printing.StandardPrintController
 		OkF = False
 		PrintPreviewControl1.StartPage = 0
 		PrintPreviewControl1.InvalidatePreview()

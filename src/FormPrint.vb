@@ -178,6 +178,13 @@ Class FormPrint
 
 		Try
 			PrintDocument1.DefaultPageSettings = PageSetting
+			' Mono's preview sizes each page from the paper alone, so a landscape page is previewed
+			' on the paper turned; the print below takes PageSetting again.
+			If Landscape AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+				PrintDocument1.DefaultPageSettings = PageSetting.Clone()
+				PrintDocument1.DefaultPageSettings.PaperSize = New PaperSize(PaperSize.PaperName, PaperSize.Height, PaperSize.Width)
+				PrintDocument1.DefaultPageSettings.Landscape = False
+			End If
 			FormPreview.PrintPreviewControl1.Document = PrintDocument1
 			FormPreview.ShowDialog()
 			' OkF false means the preview was closed without asking to print.

@@ -168,6 +168,34 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub PreviewAfterThePrintDialogDrawsItsOwnPages()
+        OpenSample(130, 140)
+        Main.mnuTableC.PerformClick()
+        ActiveFormDataNo = pTableC
+        Dim V As FormPreview = My.MyProject.Forms.FormPreview
+        Dim Printed As Integer, Seen As String = ""
+        PageN = 0
+        TestApp.AnswerDialog(Sub(P)
+                                 AnswerWhen(Function() V.Visible AndAlso (Printed > 0 OrElse Not V.lblPage.Text.EndsWith("/0")),
+                                            Sub()
+                                                Seen = V.lblPage.Text
+                                                V.mnuClose.PerformClick()
+                                            End Sub)
+                                 With DirectCast(P, FormPrint)
+                                     ' The controller Mono's PrintDialog leaves on the document after 詳細設定印刷.
+                                     .PrintDocument1.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
+                                     AddHandler .PrintDocument1.PrintPage, Sub(D, E) If Not DirectCast(D, PrintDocument).PrintController.IsPreview Then Printed += 1
+                                     .btnPreview.PerformClick()
+                                     .Close()
+                                 End With
+                             End Sub)
+        Main.mnuFilePrint.PerformClick()
+        Assert.Equal(0, Printed)
+        Assert.True(PageN > 1)
+        Assert.Equal("1/" & PageN, Seen)
+    End Sub
+
+    <Fact>
     Public Sub ClipboardGetsTheGridRowsAndTheTeacherTable()
         OpenSample(10, 10)
         Dim Clip = Function(Menu As ToolStripMenuItem) As String

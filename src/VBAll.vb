@@ -316,9 +316,10 @@ Partial Module VBAll
             .DefaultCellStyle.Font = .Font
             .ColumnHeadersDefaultCellStyle.Font = .Font
             .RowHeadersDefaultCellStyle.Font = .Font
-            ' The rows get the height .NET gives them; Mono keeps the template's first height and
-            ' draws no text that does not fit.
+            ' The rows and the column headers get the height .NET gives them; Mono keeps the first
+            ' heights and draws no text that does not fit. SetTitleDH sets its own header height later.
             .RowTemplate.Height = .Font.Height + 9
+            .ColumnHeadersHeight = .Font.Height + 9
         End With
     End Sub
 

@@ -75,8 +75,9 @@ Public Class MonoGridTests
             ScreenFontSize = 14 : Refresh()
             Dim D = FormDataA(5).DataGridView1
             Assert.Equal({14.0F, 14.0F, 14.0F}, {D.Rows(0).Cells(0).InheritedStyle.Font.Size, D.Columns(0).HeaderCell.InheritedStyle.Font.Size, D.Rows(0).HeaderCell.InheritedStyle.Font.Size})
-            ' Mono draws no cell text that does not fit its row.
+            ' Mono draws no cell or title text that does not fit its row.
             Assert.True(D.Rows(0).Height >= D.Font.Height + 9)
+            Assert.True(D.ColumnHeadersHeight >= D.Font.Height + 9)
         Finally
             ScreenFontSize = Size : Refresh()
         End Try

@@ -205,7 +205,8 @@ Partial Friend Class FormMain
                             mnuDirection.Enabled = True
                         Case 8
                             ' On form 8 the first two grid columns are not slots, so slot index =
-                            ' grid column - 2. A start in those columns is moved to column 3.
+                            ' grid column - 2. A start in those columns is moved to column 3; a selection
+                            ' that lies wholly in them enables no slot action.
                             If JA <= 2 Then JA = 3
                             If IA = IB And JA = JB Then
                                 CA = ColD(JA - 2)
@@ -243,7 +244,7 @@ Partial Friend Class FormMain
                                         mnuSuppT.Enabled = True
                                         mnuSuppTCancel.Enabled = True
                                 End Select
-                            Else
+                            ElseIf JB > 2 Then
                                 '選択複数
                                 mnuSuppT.Enabled = True
                                 mnuPop.Enabled = True

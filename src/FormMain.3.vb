@@ -536,7 +536,9 @@ Partial Friend Class FormMain
         CharHeight = ScreenFont.Height + 5
         ' Measuring "AA" minus "A" gives the width of one character without the padding
         ' MeasureString adds.
-        CharWidth = Me.CreateGraphics().MeasureString("AA", ScreenFont).Width - Me.CreateGraphics().MeasureString("A", ScreenFont).Width
+        Dim G As System.Drawing.Graphics = Me.CreateGraphics()
+        CharWidth = G.MeasureString("AA", ScreenFont).Width - G.MeasureString("A", ScreenFont).Width
+        G.Dispose()
     End Sub
 
     ''' <summary>

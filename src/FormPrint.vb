@@ -232,8 +232,12 @@ Class FormPrint
 				Exit Sub
 			End If
 
-			PrintDocument1.Print()
-			Me.Close()
+			Try
+				PrintDocument1.Print()
+				Me.Close()
+			Catch ex As Exception
+				MsgOkE(ErrorToString())
+			End Try
 		End If
 	End Sub
 

@@ -377,6 +377,7 @@ Module Print
                 PrinterObject.Graphics.DrawLine(Pen2, GXM0, GY, GXM1, GY)
             End If
         Next
+        Font0.Dispose()
     End Sub
 
     Private Sub SetTSepa()

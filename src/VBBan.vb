@@ -118,6 +118,9 @@ Module VBBan
             HY = D.DefaultPageSettings.HardMarginY
         End If
         TextScale = If(Not IsPreview AndAlso Type.GetType("Mono.Runtime") IsNot Nothing, 0.72F, 1.0F)
+        ' The fonts of the page before are released before this page's are made.
+        PrintFont?.Dispose()
+        DrawFont?.Dispose()
         PrintFont = New Font(PrinterFontName, PrinterFontSize)
         DrawFont = New Font(PrinterFontName, PrinterFontSize * TextScale)
         PrintCharH = PrintFont.GetHeight(100)

@@ -223,7 +223,7 @@ Friend Class FormData
     End Sub
 
     Private Sub FormData_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
-        SetFormOder(FormNo)
+        SetFormOrder(FormNo)
         ' The combo lists are refilled on every activation.
         SetComboAll()
         ActiveFormDataNo = FormNo
@@ -463,14 +463,14 @@ Friend Class FormData
         End If
     End Sub
     Private Sub DataGridView1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DataGridView1.KeyPress
-        Dim Asc_Renamed As Integer
+        Dim KeyAscii As Integer
 
-        Asc_Renamed = Asc(e.KeyChar)
+        KeyAscii = Asc(e.KeyChar)
         ' Only printable characters start an edit. The typed character becomes the first character
         ' of the new text.
-        If Asc_Renamed > 31 Then
+        If KeyAscii > 31 Then
             If DataGridView1.CurrentRow.Displayed And DataGridView1.CurrentCell.OwningColumn.Displayed Then
-                SetText(Asc_Renamed)
+                SetText(KeyAscii)
             End If
         End If
     End Sub

@@ -1,7 +1,7 @@
 Partial Friend Class FormMain
     Inherits System.Windows.Forms.Form
 
-#Region "Evnets"
+#Region "Events"
 
     Private Sub MenuSuppC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pumSuppC1.Click, pumSuppC2.Click, pumSuppC3.Click, pumSuppC4.Click, pumSuppC5.Click, pumSuppCCancel.Click
         Dim Index As Integer = CType(eventSender, System.Windows.Forms.ToolStripMenuItem).Tag
@@ -204,7 +204,7 @@ Partial Friend Class FormMain
         SaveSetting(ProjectSubFolder, "VerUp", "StartVerUpF", mnuHelpStartVerUp.Checked)
     End Sub
 
-    Private Sub mnuHelpResist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpResist.Click
+    Private Sub mnuHelpRegister_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpRegister.Click
         InputProduct()
         SetMainCaption()
         SetUserMenu()
@@ -222,10 +222,10 @@ Partial Friend Class FormMain
             mnuHelpVerUp.Visible = False
             mnuHelpStartVerUp.Visible = False
             mnuHelpSepa2.Visible = False
-            mnuHelpResist.Visible = False
+            mnuHelpRegister.Visible = False
             mnuHelpRemove.Visible = False
         Else
-            mnuHelpResist.Visible = Not (RightUserF)
+            mnuHelpRegister.Visible = Not (RightUserF)
             mnuHelpRemove.Visible = RightUserF
         End If
     End Sub

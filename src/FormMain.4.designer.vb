@@ -117,7 +117,7 @@ Partial Class FormMain
         Me.mnuHelpVerUp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelpStartVerUp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelpSepa2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.mnuHelpResist = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuHelpRegister = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelpRemove = New System.Windows.Forms.ToolStripMenuItem()
         Me.Toolbar1 = New System.Windows.Forms.ToolStrip()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
@@ -896,7 +896,7 @@ Partial Class FormMain
         '
         'MenuHelp
         '
-        Me.MenuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuHelp, Me.mnuHomePage, Me.mnuHelpSepa1, Me.mnuHelpVersion, Me.mnuHelpVerUp, Me.mnuHelpStartVerUp, Me.mnuHelpSepa2, Me.mnuHelpResist, Me.mnuHelpRemove})
+        Me.MenuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuHelp, Me.mnuHomePage, Me.mnuHelpSepa1, Me.mnuHelpVersion, Me.mnuHelpVerUp, Me.mnuHelpStartVerUp, Me.mnuHelpSepa2, Me.mnuHelpRegister, Me.mnuHelpRemove})
         Me.MenuHelp.MergeAction = System.Windows.Forms.MergeAction.Remove
         Me.MenuHelp.Name = "MenuHelp"
         Me.MenuHelp.Size = New System.Drawing.Size(77, 24)
@@ -945,12 +945,12 @@ Partial Class FormMain
         Me.mnuHelpSepa2.Name = "mnuHelpSepa2"
         Me.mnuHelpSepa2.Size = New System.Drawing.Size(236, 6)
         '
-        'mnuHelpResist
+        'mnuHelpRegister
         '
-        Me.mnuHelpResist.Name = "mnuHelpResist"
-        Me.mnuHelpResist.Size = New System.Drawing.Size(239, 24)
-        Me.mnuHelpResist.Tag = "8"
-        Me.mnuHelpResist.Text = "製品の登録(&R)"
+        Me.mnuHelpRegister.Name = "mnuHelpRegister"
+        Me.mnuHelpRegister.Size = New System.Drawing.Size(239, 24)
+        Me.mnuHelpRegister.Tag = "8"
+        Me.mnuHelpRegister.Text = "製品の登録(&R)"
         '
         'mnuHelpRemove
         '

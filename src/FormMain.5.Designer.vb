@@ -43,7 +43,7 @@ Partial Class FormMain
     Public WithEvents pumFix As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents pumUnFix As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents tsbSepa1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuHelpResist As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpRegister As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHelpRemove As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHelpVerUp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHelpStartVerUp As System.Windows.Forms.ToolStripMenuItem

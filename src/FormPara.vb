@@ -195,12 +195,12 @@ Friend Class FormPara
 	End Sub
 
 	'時間Tot（年間回数）の選択が変更された場合の、補助監督回数含める無効/有効
-	Private Sub chkYearTot_CheckedChanged(sender As Object, e As EventArgs) Handles chkYearN.CheckedChanged
+	Private Sub chkYearN_CheckedChanged(sender As Object, e As EventArgs) Handles chkYearN.CheckedChanged
 		chkYearAux.Enabled = chkYearN.Checked
 	End Sub
 
 	'時間Tot（今回回数）の選択が変更された場合の、補助監督回数含める無効/有効
-	Private Sub chkNowTot_CheckedChanged(sender As Object, e As EventArgs) Handles chkNowN.CheckedChanged
+	Private Sub chkNowN_CheckedChanged(sender As Object, e As EventArgs) Handles chkNowN.CheckedChanged
 		chkNowAux.Enabled = chkNowN.Checked
 	End Sub
 

@@ -19,7 +19,7 @@ Friend Class FormResult
     End Sub
 
     Private Sub FormResult_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        SetFormOder(cFormResult)
+        SetFormOrder(cFormResult)
         ' DisplayTTable wiped the yellow marks of the listed teachers. Not in the middle of a run,
         ' where the first listed teacher shows this form: ReDrawMark switches JustifyNo to 3.
         ' 適正化 runs with FormExe open, and 条件確認 with table 8 hidden.

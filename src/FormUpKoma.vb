@@ -53,7 +53,7 @@ Friend Class FormUpKoma
     End Sub
 
     Private Sub FormUpKoma_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        SetFormOder(cFormUpKoma)
+        SetFormOrder(cFormUpKoma)
     End Sub
 
     Private Sub FormUpKoma_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing

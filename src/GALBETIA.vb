@@ -1296,7 +1296,7 @@ UpSkip:
                                     If VC > 1 Then
                                         JustHCont(n, j, i, HA, VC)
                                         If PX = 0 Then
-                                            If GetTDContN(n) <= .DContN Then GoTo 24280
+                                            If GetTDContN(n) <= .DContN Then GoTo DContNDone
                                         End If
                                     End If
                                 End If
@@ -1305,7 +1305,7 @@ UpSkip:
                     End If
                 End If
 
-24280:
+DContNDone:
                 ' Counts regular-room hours and -30006 marks; other marks have Math.Abs above NC.
                 If DMinCheckF And .DMinF Then
                     For j = 1 To ND
@@ -4189,7 +4189,7 @@ pp:
     ''' <summary>
     ''' Moves FormNo to the front of FormOrder, so index 1 is the most recent form.
     ''' </summary>
-    Public Sub SetFormOder(ByVal FormNo As Integer)
+    Public Sub SetFormOrder(ByVal FormNo As Integer)
         Dim i, k As Integer
         For i = 1 To MFormOrder
             If FormOrder(i) = FormNo Then

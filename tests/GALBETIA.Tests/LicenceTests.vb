@@ -60,12 +60,12 @@ Public Class LicenceTests
                                  f.Controls.OfType(Of TextBox)().First().Text = "試験 太郎"
                                  f.AcceptButton.PerformClick()
                              End Sub)
-        My.MyProject.Forms.FormMain.mnuHelpResist.PerformClick()
+        My.MyProject.Forms.FormMain.mnuHelpRegister.PerformClick()
         Assert.StartsWith("製品の登録に失敗しました。", Box())
         Assert.False(RightUserF)
         Assert.Equal("", GetSetting(ProjectSubFolder, "Product", "UserName", ""))
         Assert.Equal("", GetSetting(ProjectSubFolder, "Product", "ProductKey", ""))
-        Assert.True(My.MyProject.Forms.FormMain.mnuHelpResist.Available)
+        Assert.True(My.MyProject.Forms.FormMain.mnuHelpRegister.Available)
     End Sub
 
     <Fact>

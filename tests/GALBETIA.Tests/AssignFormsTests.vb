@@ -1,6 +1,7 @@
 ''' <summary>
-''' The assignment jobs through the menus and the dialogs of issue 7: one day of two periods, two
-''' rooms 1A and 1B, four teachers; each period lasts 50 minutes.
+''' The assignment jobs through the menus and their dialogs (FormAssignPause, FormPara, FormSelect,
+''' FormSelectRoom, FormSure, FormNAux, FormOption) and lists (FormResult, FormUpKoma): one day of
+''' two periods, two rooms 1A and 1B, four teachers; each period lasts 50 minutes.
 ''' </summary>
 Public Class AssignFormsTests
 

@@ -24,7 +24,7 @@ Module GALBETIA
 	Const MFormOrder As Integer = 11
 	
 	Dim FormOrder() As Integer = {0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11}
-	Dim FormF(11) As Boolean
+	Dim FormF(MFormOrder) As Boolean
 	
 	''' <summary>
 	''' Automatic assignment over the chosen rooms and columns; each failure is listed in
@@ -35,7 +35,6 @@ Module GALBETIA
 		Dim j As Integer
 		Dim WS As String = ""
 		Dim k, D, H, i, HA, HB, DS, DE, HS, HE, DN, HN, n, m As Integer
-		Dim BuT() As String
 
 
         FormAssignPause.ShowDialog()
@@ -118,8 +117,7 @@ pp:
 
 		Edit.DisplayAllTable()
 
-        BuT = New String() {WS, vbCrLf & "代入率は ", Mid(Str(NOk), 2) & "/" & Mid(Str(NTry), 2) & " コマでした。" & vbCrLf & GetExeTime()}
-        WS = Join(BuT, "")
+        WS = Join(New String() {WS, vbCrLf & "代入率は ", Mid(Str(NOk), 2) & "/" & Mid(Str(NTry), 2) & " コマでした。" & vbCrLf & GetExeTime()}, "")
         MsgOkI(WS)
 
         WriteF = True
@@ -139,10 +137,9 @@ pp:
 		Dim j As Integer
 		Dim WS As String
 		Dim k, D, H, i, HA, HB, DS, DE, HS, HE, DN, HN, n, m As Integer
-		Dim BuT() As String
 
         Select Case JustifyNo
-            Case 1
+            Case cJustify
                 KXF = True
                 SubTitle = "適正化"
 
@@ -161,7 +158,7 @@ pp:
 
                 FormResult.Visible = False
 
-            Case 2
+            Case cVerify
                 KXF = False
                 SubTitle = "条件確認"
 
@@ -174,8 +171,8 @@ pp:
 
                 FormResult.Visible = False
 
-                If FormDataA(8).LoadF = False Then FormDataA(8).Show()
-                FormDataA(8).Visible = False
+                If FormDataA(pTableT).LoadF = False Then FormDataA(pTableT).Show()
+                FormDataA(pTableT).Visible = False
 
                 DisplayTTable()
 
@@ -187,7 +184,7 @@ pp:
 		VA = ""
 		
         For n = PA To PB
-            FormExe.Label2.Text = UInt(n, 3) & ". " & TName(n, 0)
+            FormExe.Label2.Text = UInt(n, 3) & ". " & TName(n, jtName)
 
             JustExe(n)
 
@@ -197,19 +194,18 @@ pp:
         FormExe.Close()
 
         Select Case JustifyNo
-            Case 1
+            Case cJustify
                 Edit.DisplayAllTable()
 
                 If PX = -1 Then WS = "中止します。" Else WS = "終了しました。"
 
-                WS = WS & Chr(13)
+                WS = WS & vbCr
                 If NJust = 0 Then
                     If PX = -1 Then WS = WS & "ここまでは"
                     WS = WS & "すべて条件に合っていました。"
                 Else
                     If PX = -1 Then WS = WS & "ここまでの"
-                    BuT = New String() {WS, "解消率は ", Mid(Str(NOk), 2) & "/" & Mid(Str(NJust), 2) & " コマでした。"}
-                    WS = Join(BuT, "")
+                    WS = Join(New String() {WS, "解消率は ", Mid(Str(NOk), 2) & "/" & Mid(Str(NJust), 2) & " コマでした。"}, "")
                 End If
                 MsgOkI(WS & vbCrLf & GetExeTime())
 
@@ -220,9 +216,9 @@ pp:
                 WriteF = True
                 MakedF = True
 
-            Case 2
+            Case cVerify
 
-                FormDataA(8).Visible = True
+                FormDataA(pTableT).Visible = True
 
                 If FormResult.Visible = True Then
                     FormResult.List1.SelectedIndex = 0
@@ -270,14 +266,12 @@ pp:
 	''' fill; of the marks at -30000 and below only -30006 counts.
 	''' </summary>
 	Private Function GetV1(ByVal T As Integer, ByVal D As Integer, ByVal H As Integer) As Integer
-        Dim Cn As Integer
-        Cn = TTable(T, D, H)
-        Select Case Cn
+        Select Case TTable(T, D, H)
             Case 0
                 GetV1 = 0
             Case Is > -30000
                 GetV1 = 1
-            Case -30006
+            Case cJugyou
                 GetV1 = 1
             Case Else
                 GetV1 = 0
@@ -537,14 +531,14 @@ pp:
                                 Case Is > -30000
                                     k = CourseC(Math.Abs(Cn))
                                     VE = .TimeD
-                                Case -30001
+                                Case cTantou
                                     k = 0
                                     If .TimeTantouF Then
                                         VE = .TimeD
                                     Else
                                         VE = 0
                                     End If
-                                Case -30006
+                                Case cJugyou
                                     k = 0
                                     VE = .TimeD
                                 Case Is > -30010
@@ -1238,7 +1232,7 @@ UpSkip:
                                 VC = 0
                             Else
                                 k = TTable(n, j, i)
-                                If k = -30006 Then
+                                If k = cJugyou Then
                                     ES = 0
                                 Else
                                     Ec = Math.Abs(k)
@@ -1282,7 +1276,7 @@ UpSkip:
                                     VC = 0
                                 Else
                                     k = TTable(n, j, i)
-                                    If k = -30006 Then
+                                    If k = cJugyou Then
                                         ES = 0
                                     Else
                                         Ec = Math.Abs(k)
@@ -1317,7 +1311,7 @@ DContNDone:
                                 If Ec > 0 Then
                                     VC = VC + 1
                                 End If
-                            ElseIf k = -30006 Then
+                            ElseIf k = cJugyou Then
                                 VC = VC + 1
                             End If
                         Next 
@@ -1477,14 +1471,14 @@ DContNDone:
                                                 Case Is > -30000
                                                     VC = CourseC(Math.Abs(W))
                                                     DS = .TimeD
-                                                Case -30001
+                                                Case cTantou
                                                     VC = 0
                                                     If .TimeTantouF Then
                                                         DS = .TimeD
                                                     Else
                                                         DS = 0
                                                     End If
-                                                Case -30006
+                                                Case cJugyou
                                                     VC = 0
                                                     DS = .TimeD
                                                 Case Is > -30010
@@ -1808,7 +1802,7 @@ pp:
 		
 		Select Case JustifyNo
 			
-			Case 1
+			Case cJustify
 				
 				C = TTable(T, D, H)
 				If C < 1 Then
@@ -1852,7 +1846,7 @@ pp:
 				
 			Case Else
 				
-				With FormDataA(8).DataGridView1
+				With FormDataA(pTableT).DataGridView1
                     ' Grid cells are 0-based and the teacher grid has two leading columns, hence
                     ' ColPos + 2 - 1.
                     .Rows(T - 1).Cells(ColPos(D, H) + 2 - 1).Style.BackColor = MarkColor
@@ -1871,11 +1865,11 @@ pp:
 	Private Sub DisplayResult(ByVal T As Integer, ByVal UA As Integer, ByVal UB As Integer)
 		Dim WS As String
 		
-		If JustifyNo >= 3 Then Exit Sub
+		If JustifyNo >= cMarking Then Exit Sub
 		If UA <= 0 Then Exit Sub
 		
 		If NChecked = 0 Then
-			If JustifyNo = 1 Then
+			If JustifyNo = cJustify Then
                 FormResult.Text = "適正化の結果"
                 FormResult.HelpA = "適正化.htm"
             Else
@@ -1891,7 +1885,7 @@ pp:
 		NChecked = NChecked + 1
 		CheckedT(NChecked) = T
 		
-		If JustifyNo = 1 Then
+		If JustifyNo = cJustify Then
 			If UA = UB Then
 				WS = "◎"
 			ElseIf UB > 0 Then 
@@ -1900,7 +1894,7 @@ pp:
 				WS = "×"
 			End If
 			
-            FormResult.List1.Items.Add(WS & TName(T, 0))
+            FormResult.List1.Items.Add(WS & TName(T, jtName))
 
 
             NJust = NJust + UA
@@ -1908,7 +1902,7 @@ pp:
 
         Else
 
-            FormResult.List1.Items.Add(ChrW(12288) & TName(T, 0))
+            FormResult.List1.Items.Add(ChrW(12288) & TName(T, jtName))
 
         End If
 
@@ -1920,14 +1914,13 @@ pp:
 	''' </summary>
 	Public Sub ReDrawMark()
 		
-		Dim j, i, t As Integer
+		Dim j, i As Integer
 		
-		JustifyNo = 3
-		If FormDataA(8).LoadF = False Then FormEditShow(8)
+		JustifyNo = cMarking
+		If FormDataA(pTableT).LoadF = False Then FormEditShow(pTableT)
 		
         For i = 1 To NChecked
-            t = CheckedT(i)
-            JustExe(t)
+            JustExe(CheckedT(i))
         Next 
 		
         ReDrawMarkF = False
@@ -1937,7 +1930,6 @@ pp:
 	Public Sub MoveT(ByVal T As Integer, ByVal J1 As Integer)
 		
 		Dim C, D, H, j, H1 As Integer
-		Dim WS As String
 		
 		' Teacher grid columns are offset by 2 from the day-hour columns built by SetDH.
 		D = ColD(J1 - 2)
@@ -1990,8 +1982,7 @@ pp:
 			H1 = RH(0)
 			PushDown(C, T, j, H1)
 			If PX > 0 Then
-				WS = GetError(T, PX)
-				MsgOkE(WS & "ため、移動できません。")
+				MsgOkE(GetError(T, PX) & "ため、移動できません。")
 			End If
 			
 		End If
@@ -2008,9 +1999,9 @@ pp:
 		Dim J1, J2 As Integer
 		Dim WS As String
 		Dim n As Integer
-		Dim i, j, k, M As Integer
+		Dim i, j, k As Integer
 		' Indexed by teacher number, so teachers run up to 200.
-		Dim P(200) As Integer
+		Dim P(MT) As Integer
 		
 		MovedKomaN = 0
 		
@@ -2031,8 +2022,7 @@ pp:
 				If k = 0 Then
 					MovedKomaN = MovedKomaN + 1
 					MovedKomaP(MovedKomaN) = i
-					M = RT(i)
-					P(M) = 1
+					P(RT(i)) = 1
 				End If
 			End If
 		Next 
@@ -2054,8 +2044,8 @@ pp:
 				WS = WS & SetInt5(RC(i), RT(i), RD(i), RH(i), RP(i))
 			Next 
 			
-			Call GetSelectCells(FormDataA(8).DataGridView1, J1, J2, n, k)
-			SetDoM(RW, 8, J1, n, J2, k, WS)
+			Call GetSelectCells(FormDataA(pTableT).DataGridView1, J1, J2, n, k)
+			SetDoM(RW, pTableT, J1, n, J2, k, WS)
 			
 		Else
 			
@@ -2128,7 +2118,7 @@ pp:
 
         If HC > 0 Then
 
-            SetDoM(4, 8, T1, T2, K1, K2, SetInt(HC) & St)
+            SetDoM(4, pTableT, T1, T2, K1, K2, SetInt(HC) & St)
 
             DisplayAllTable()
         Else
@@ -2165,7 +2155,7 @@ pp:
 		
 		If HC > 0 Then
 			
-			SetDoM(4, 9, C1, C2, J1, J2, SetInt(HC) & St)
+			SetDoM(4, pTableC, C1, C2, J1, J2, SetInt(HC) & St)
 			
 			DisplayAllTable()
 		Else
@@ -2198,7 +2188,6 @@ pp:
 	Public Sub DownT(ByVal T As Integer, ByVal J1 As Integer)
 		
 		Dim C, D, H As Integer
-		Dim WS As String
 		
 		D = ColD(J1 - 2)
 		H = ColH(J1 - 2)
@@ -2225,8 +2214,7 @@ pp:
 			MakeSure(2, KN)
 		Else
 			If PX > 0 Then
-				WS = GetError(T, PX)
-				MsgOkE(WS & "ため、代入できません。")
+				MsgOkE(GetError(T, PX) & "ため、代入できません。")
 			End If
 		End If
 		
@@ -2238,7 +2226,6 @@ pp:
     ''' </summary>
     Public Sub DownHT(ByVal T As Integer, ByVal J1 As Integer)
         Dim C, D, H As Integer
-        Dim WS As String
 
         D = ColD(J1 - 2)
         H = ColH(J1 - 2)
@@ -2254,14 +2241,13 @@ pp:
         PX = CheckDown(C, T, D, H)
         Select Case PX
             Case 1, 2
-                WS = GetError(T, PX)
-                MsgOkE(WS & "ため、代入できません。")
+                MsgOkE(GetError(T, PX) & "ため、代入できません。")
                 Exit Sub
         End Select
 
         PushDown(C, T, D, H)
 
-        SetDoM(3, 8, T, T, J1, J1, SetInt4(C, T, D, H))
+        SetDoM(3, pTableT, T, T, J1, J1, SetInt4(C, T, D, H))
 
         DisplayAllTable()
 
@@ -2297,7 +2283,7 @@ pp:
 
         If HC > 0 Then
 
-            SetDoM(5, 8, T1, T2, K1, K2, SetInt(HC) & St)
+            SetDoM(5, pTableT, T1, T2, K1, K2, SetInt(HC) & St)
 
             DisplayAllTable()
         Else
@@ -2334,7 +2320,7 @@ pp:
 		
         If HC > 0 Then
 
-            SetDoM(5, 9, C1, C2, J1, J2, SetInt(HC) & St)
+            SetDoM(5, pTableC, C1, C2, J1, J2, SetInt(HC) & St)
 
             DisplayAllTable()
         Else
@@ -2369,7 +2355,7 @@ pp:
 		
         If HC > 0 Then
 
-            SetDoM(6, 8, T1, T2, K1, K2, SetInt(HC) & St)
+            SetDoM(6, pTableT, T1, T2, K1, K2, SetInt(HC) & St)
 
             DisplayAllTable()
         Else
@@ -2403,7 +2389,7 @@ pp:
 		
         If HC > 0 Then
 
-            SetDoM(6, 9, C1, C2, J1, J2, SetInt(HC) & St)
+            SetDoM(6, pTableC, C1, C2, J1, J2, SetInt(HC) & St)
 
             DisplayAllTable()
         Else
@@ -2471,7 +2457,7 @@ pp:
         If HC > 0 Then
 
             ' Columns are passed + 2 to match the teacher grid.
-            SetDoM(7, 8, T1, T2, J1 + 2, J2 + 2, SetInt(P) & SetInt(HC) & WS)
+            SetDoM(7, pTableT, T1, T2, J1 + 2, J2 + 2, SetInt(P) & SetInt(HC) & WS)
 
             DisplayTTable()
         Else
@@ -2483,7 +2469,7 @@ pp:
 	Public Sub SuppressC(ByVal P As Integer, ByVal C1 As Integer, ByVal C2 As Integer, ByVal J1 As Integer, ByVal J2 As Integer)
 		
 		Dim j, k, i, C, t, D, H, HC, i1, i2 As Integer
-		Dim A(100) As Integer
+		Dim A(MDH) As Integer
 		Dim WS, BuT As String
 
         PA = 1
@@ -2505,8 +2491,8 @@ pp:
                     ' After the decrement, the chosen index counts ten hours per day: 23 gives D
                     ' 3, H 3, and with P 4 the code is -(40000 + 300 + 3) = -40303. These codes
                     ' lie below -30000, so they are treated as marks.
-                    D = (PA - 1) \ 10 + 1
-                    H = (PA - 1) Mod 10 + 1
+                    D = (PA - 1) \ MHour + 1
+                    H = (PA - 1) Mod MHour + 1
                     i = -(P * 10000 + D * 100 + H)
                 End If
 
@@ -2564,7 +2550,7 @@ pp:
 
         If HC > 0 Then
 
-            SetDoM(8, 9, C1, C2, J1, J2, SetInt(HC) & WS)
+            SetDoM(8, pTableC, C1, C2, J1, J2, SetInt(HC) & WS)
 
             DisplayCTable()
         Else
@@ -2620,7 +2606,7 @@ pp:
 		
         If HC > 0 Then
 
-            SetDoM(9, 9, C1, C2, J1, J2, SetInt(X) & SetInt(HC) & WS)
+            SetDoM(9, pTableC, C1, C2, J1, J2, SetInt(X) & SetInt(HC) & WS)
 
             DisplayCTable()
         Else
@@ -2664,7 +2650,7 @@ pp:
 				If C <= Col2 Then
 					If CellW > "" Then
 						NTry = NTry + 1
-                        If FormNo1 = 8 Then
+                        If FormNo1 = pTableT Then
                             PasteTableT1(t, ColD(C - 2), ColH(C - 2), CellW, WS)
                         Else
                             PasteTableC1(t, ColD(C), ColH(C), CellW, WS)
@@ -2697,7 +2683,7 @@ pp:
 		Dim i, C, k As Integer
 		
 		For i = 1 To NX
-			If CName(i, 0) = A Then
+			If CName(i, jcName) = A Then
 				If TTable(T, D, H) = 0 And CTable(i, D, H) = 0 And ETable(i, D, H) = 0 Then
 					PushDown(i, T, D, H)
 					NOk = NOk + 1
@@ -2741,7 +2727,7 @@ pp:
 		Dim i, t As Integer
 		
 		For i = 1 To NT
-            If TName(i, 0) = A Then
+            If TName(i, jtName) = A Then
                 If TTable(i, D, H) = 0 And CTable(C, D, H) = 0 And ETable(C, D, H) = 0 Then
                     PushDown(C, i, D, H)
                     NOk = NOk + 1
@@ -2769,7 +2755,7 @@ pp:
 		
 		Dim i As Integer
 		
-		For i = 0 To 4
+		For i = 0 To MPara
 			GetPara1(i)
 		Next 
 	End Sub
@@ -2782,47 +2768,47 @@ pp:
 		
 		With Para(ParaP)
 			
-			.YearNF = .CheckF(0)
-			.YearN = .CheckV(0)
+			.YearNF = .CheckF(pYearN)
+			.YearN = .CheckV(pYearN)
 			
-			.NowNF = .CheckF(1)
-			.NowN = .CheckV(1)
+			.NowNF = .CheckF(pNowN)
+			.NowN = .CheckV(pNowN)
 			
-			.DTotF = .CheckF(2)
-			.DTot = .CheckV(2)
+			.DTotF = .CheckF(pDTot)
+			.DTot = .CheckV(pDTot)
 			
-			.DContF = .CheckF(3)
-			.DCont = .CheckV(3)
+			.DContF = .CheckF(pDCont)
+			.DCont = .CheckV(pDCont)
 			
-			.DContNF = .CheckF(4)
-			.DContN = .CheckV(4)
+			.DContNF = .CheckF(pDContN)
+			.DContN = .CheckV(pDContN)
 			
-			.DMinF = .CheckF(5)
-			.DMin = .CheckV(5)
+			.DMinF = .CheckF(pDMin)
+			.DMin = .CheckV(pDMin)
 			
-			.HTotF = .CheckF(6)
-			.HTot = .CheckV(6)
+			.HTotF = .CheckF(pHTot)
+			.HTot = .CheckV(pHTot)
 			
-			.HContF = .CheckF(7)
-			.HCont = .CheckV(7)
+			.HContF = .CheckF(pHCont)
+			.HCont = .CheckV(pHCont)
 			
-			.RoomNF = .CheckF(8)
-			.RoomN = .CheckV(8)
+			.RoomNF = .CheckF(pRoomN)
+			.RoomN = .CheckV(pRoomN)
 			
-			.GroupNF = .CheckF(9)
-			.GroupN = .CheckV(9)
+			.GroupNF = .CheckF(pGroupN)
+			.GroupN = .CheckV(pGroupN)
 			
-			.AuxNF = .CheckF(10)
-			.AuxN = .CheckV(10)
+			.AuxNF = .CheckF(pAux)
+			.AuxN = .CheckV(pAux)
 			
-			.TimeDF = .CheckF(11)
-			.TimeD = .CheckV(11)
+			.TimeDF = .CheckF(pTimeD)
+			.TimeD = .CheckV(pTimeD)
 			
-			.YearTimeF = .CheckF(12)
-			.YearTime = .CheckV(12)
+			.YearTimeF = .CheckF(pYearTime)
+			.YearTime = .CheckV(pYearTime)
 			
-			.NowTimeF = .CheckF(13)
-			.NowTime = .CheckV(13)
+			.NowTimeF = .CheckF(pNowTime)
+			.NowTime = .CheckV(pNowTime)
 			
 			' The run scan in CheckDown is needed by either consecutive rule.
 			.TDContGF = .DContF Or .DContNF
@@ -2871,14 +2857,12 @@ pp:
 	Private Function GetError(ByVal T As Integer, ByVal PX As Integer) As String
 		
 		Dim WS As String
-		Dim Cn As Integer
 		
 		WS = ""
 		With Para(TPara(T))
 			Select Case PX
 				Case 1
-                    Cn = CTable(EC, EX, EY)
-                    Select Case Cn
+                    Select Case CTable(EC, EX, EY)
                         Case Is < -30000
                             WS = "試験が禁止されている"
                         Case Is < 0
@@ -2887,8 +2871,7 @@ pp:
                             WS = "監督が付いている"
                     End Select
 				Case 2
-                    Cn = TTable(ET, EX, EY)
-                    Select Case Cn
+                    Select Case TTable(ET, EX, EY)
                         Case Is < -30000
                             WS = "試験が禁止されている"
                         Case Is < 0
@@ -2905,7 +2888,7 @@ pp:
 				Case 6
 					WS = StrInt(EY) & "時間目の監督が連続" & StrInt(.HCont) & "時間を越える"
 				Case 7
-					WS = CName(EC, 0) & "の監督回数が" & StrInt(.RoomN) & "回を越える"
+					WS = CName(EC, jcName) & "の監督回数が" & StrInt(.RoomN) & "回を越える"
 				Case 8
 					WS = "監督は前の時間からの連続でなければならない"
 				Case 9
@@ -2988,14 +2971,14 @@ pp:
 
             swWriteData(NT)
             For k = 1 To NT
-                For m = 0 To 6
+                For m = 0 To jnT
                     swWriteLine(TName(k, m))
                 Next
             Next
 
             swWriteData(NC)
             For k = 1 To NC
-                For m = 0 To 3
+                For m = 0 To jnC
                     swWriteLine(CName(k, m))
                 Next
             Next
@@ -3009,7 +2992,7 @@ pp:
 
             ' TTable is written from day 0 and hour 0, and DayHour(0) is written too, so it is
             ' fixed at 10 to give day 0 a known length.
-            DayHour(0) = 10
+            DayHour(0) = MHour
             For j = 0 To ND
                 swWriteData(DayHour(j))
             Next
@@ -3079,12 +3062,12 @@ pp:
 		
         ' The last set index and last slot index; ReadPara reads them back as loop bounds, so they
         ' must match the loops below.
-        swWriteData(4)
-		swWriteData(13)
+        swWriteData(MPara)
+		swWriteData(NPara)
 		
-		For L = 0 To 4
+		For L = 0 To MPara
 			With Para(L)
-				For k = 0 To 13
+				For k = 0 To NPara
 					swWriteData(.CheckF(k))
 					swWriteData(.CheckV(k))
 				Next 
@@ -3170,14 +3153,14 @@ pp:
 
             srReadData(NT)
             For k = 1 To NT
-                For m = 0 To 6
+                For m = 0 To jnT
                     srReadData(TName(k, m))
                 Next
             Next
 
             srReadData(NC)
             For k = 1 To NC
-                For m = 0 To 3
+                For m = 0 To jnC
                     srReadData(CName(k, m))
                 Next
             Next
@@ -3272,7 +3255,7 @@ pp:
 		Dim L, k As Integer
 		
 		KX = 10
-        For L = 0 To 4
+        For L = 0 To MPara
             With Para(L)
 
                 .Initialize()
@@ -3280,9 +3263,9 @@ pp:
                 For k = 0 To 10
                     .CheckV(k) = 1
                 Next
-                .CheckV(11) = 10
-                .CheckV(12) = 10
-                .CheckV(13) = 10
+                .CheckV(pTimeD) = 10
+                .CheckV(pYearTime) = 10
+                .CheckV(pNowTime) = 10
                 .GroupP = 0
                 .TRoomP = 0
             End With
@@ -3309,9 +3292,9 @@ pp:
 		Array.Clear(TimeNow, 0, TimeNow.Length)
 		
         ' Clears DataL for rows 1 to 93, days 1 to 10 and hours 1 to 10.
-        For i = 1 To 93
-            For j = 1 To 10
-                For k = 1 To 10
+        For i = 1 To ML
+            For j = 1 To MDay
+                For k = 1 To MHour
                     DataL(i, j, k) = ""
                 Next
             Next
@@ -3375,7 +3358,7 @@ pp:
 		For i = 1 To NC
 
 
-            S = CName(i, 1)
+            S = CName(i, jcCourse)
             If S > "" Then
                 F = False
                 For k = 1 To NR
@@ -3389,7 +3372,7 @@ pp:
                     ' timetable.
                     CourseC(i) = k
                 Else
-                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & CName(i, 0) & "：" & S)
+                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & CName(i, jcName) & "：" & S)
                 End If
             End If
 
@@ -3402,7 +3385,7 @@ pp:
         For i = NC + 1 To NX
             k = k + 1
             ' Names exist for at most five auxiliary rooms; a sixth gets an empty name.
-            CName(i, 0) = "補" & Mid("１２３４５", k, 1)
+            CName(i, jcName) = "補" & Mid("１２３４５", k, 1)
         Next
     End Sub
 	
@@ -3438,7 +3421,7 @@ pp:
 		Array.Clear(GroupC, 0, GroupC.Length)
 		
         For i = 1 To NC
-            S = CName(i, 2)
+            S = CName(i, jcGroup)
             If S > "" Then
                 F = False
                 For k = 1 To NG
@@ -3450,7 +3433,7 @@ pp:
                 If F Then
                     GroupC(i) = k
                 Else
-                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & CName(i, 0) & "：" & S)
+                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & CName(i, jcName) & "：" & S)
                 End If
             End If
         Next
@@ -3473,7 +3456,7 @@ pp:
 		ErrW = ""
         Array.Clear(GroupT, 0, GroupT.Length)
         For i = 1 To NT
-            S = TName(i, 3)
+            S = TName(i, jtGroup)
             If S > "" Then
                 F = False
                 For k = 1 To NG
@@ -3485,7 +3468,7 @@ pp:
                 If F Then
                     GroupT(i) = k
                 Else
-                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & TName(i, 0) & "：" & S)
+                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & TName(i, jtName) & "：" & S)
                 End If
             End If
         Next
@@ -3509,14 +3492,14 @@ pp:
 		ErrW = ""
 		
         For i = 1 To NT
-            S = TName(i, 4)
+            S = TName(i, jtPara)
             If S.Length > 0 Then
                 ' A to E select Para set 0 to 4; a blank entry leaves 0.
                 K1 = InStr("ABCDE", S)
                 If K1 > 0 Then
                     TPara(i) = K1 - 1
                 Else
-                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & TName(i, 0) & "：" & S)
+                    SetErr(ErrN, ErrW, "NO." & i.ToString & " " & TName(i, jtName) & "：" & S)
                 End If
 
             End If
@@ -3542,7 +3525,7 @@ pp:
 		Array.Clear(TRoomF, 0, TRoomF.Length)
 		
         For k = 1 To NT
-            S = TName(k, 6)
+            S = TName(k, jtRoom)
             K3 = 0
             W = ""
             Do Until S = ""
@@ -3550,7 +3533,7 @@ pp:
 
                 F = False
                 For k2 = 1 To NC
-                    If S1 = CName(k2, 0) Then
+                    If S1 = CName(k2, jcName) Then
                         F = True
                         Exit For
                     End If
@@ -3563,7 +3546,7 @@ pp:
                     TRoomF(k, 0) = True
                 Else
                     If W = "" Then
-                        W = "NO." & k.ToString & " " & TName(k, 0) & "：" & S1
+                        W = "NO." & k.ToString & " " & TName(k, jtName) & "：" & S1
                     Else
                         W = W & "," & S1
                     End If
@@ -3777,13 +3760,13 @@ pp:
 	''' </summary>
 	Public Sub SetKOrder()
         Dim i, j, k As Integer
-        Dim L(200) As Integer
+        Dim L(MT) As Integer
 
         For i = 1 To NT
 
-            KBefore(i) = CInt(Val(TName(i, 1)))
+            KBefore(i) = CInt(Val(TName(i, jtKaisuu)))
             KAfter(i) = KBefore(i) + KNow(i)
-            TimeBefore(i) = CInt(Val(TName(i, 2)))
+            TimeBefore(i) = CInt(Val(TName(i, jtJikan)))
             TimeAfter(i) = TimeBefore(i) + TimeNow(i)
             L(i) = KAfter(i)
             TP(i) = i
@@ -3823,7 +3806,7 @@ pp:
         DoMenu(DoIndex) = -DoMenu(DoIndex)
 		DoIndex = DoIndex - 1
 		' The undo history is a ring of 101 slots; stepping back from 0 wraps to 100.
-		If DoIndex < 0 Then DoIndex = 100
+		If DoIndex < 0 Then DoIndex = DoMax
 
         With FormDataA(DoF)
             .DataGridView1.CurrentCell = .DataGridView1.Rows(J1 - 1).Cells(K1 - 1)
@@ -4072,8 +4055,7 @@ pp:
 
                 Dim i3 As Integer
                 For i3 = 1 To i
-                    J2 = GetInt(WS)
-                    Select Case J2
+                    Select Case GetInt(WS)
                         Case 1
                             GetInt4(WS, C, T1, J1, J2)
 
@@ -4210,8 +4192,6 @@ pp:
 
 
         Dim frmForm As Object
-        Dim f1 As String
-        Dim FN As Integer
 
         With FormMain
             .MenuFile.Enabled = False
@@ -4226,27 +4206,25 @@ pp:
         Array.Clear(FormF, 0, FormF.Length)
 
         For Each frmForm In My.Application.OpenForms
-            f1 = CType(frmForm, Form).Name
-            Select Case f1
+            Select Case CType(frmForm, Form).Name
                 Case "FormMain"
                 Case "FormData"
                     FormF(CType(frmForm, FormData).FormNo) = True
                 Case "FormUpKoma"
-                    FormF(10) = True
+                    FormF(cFormUpKoma) = True
                 Case "FormResult"
-                    FormF(MFormOrder) = True
+                    FormF(cFormResult) = True
             End Select
         Next
 
         For k As Integer = MFormOrder To 1 Step -1
             If FormF(FormOrder(k)) Then
-                FN = FormOrder(k)
-                Select Case FN
+                Select Case FormOrder(k)
                     Case Is < 10
                         FormDataA(FormOrder(k)).Enabled = False
-                    Case 10
+                    Case cFormUpKoma
                         FormUpKoma.Enabled = False
-                    Case MFormOrder
+                    Case cFormResult
                         FormResult.Enabled = False
                 End Select
             End If
@@ -4257,7 +4235,6 @@ pp:
 
     Public Sub AllEnabledOn()
 
-        Dim f1 As Integer
 
         With FormMain
             .MenuFile.Enabled = True
@@ -4272,13 +4249,12 @@ pp:
         ' Goes from the oldest form to the newest, so the most recent is enabled last.
         For k As Integer = MFormOrder To 1 Step -1
             If FormF(FormOrder(k)) Then
-                f1 = FormOrder(k)
-                Select Case f1
+                Select Case FormOrder(k)
                     Case Is < 10
                         FormDataA(FormOrder(k)).Enabled = True
-                    Case 10
+                    Case cFormUpKoma
                         FormUpKoma.Enabled = True
-                    Case MFormOrder
+                    Case cFormResult
                         FormResult.Enabled = True
                 End Select
             End If

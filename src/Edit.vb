@@ -61,11 +61,9 @@ Module Edit
                 Case Is = 3
                     GetClipData()
                     B = GetBlockData(.DataGridView1, I1, J1, I2, J2)
-                    Dim DNum As Integer
-                    DNum = ClipCN
                     ' The two blocks are padded to the same column count before ClipT and B are
                     ' joined into one block.
-                    Select Case DNum
+                    Select Case ClipCN
                         Case Is < CS
                             AddNullData(ClipT, CS - ClipCN)
                         Case Is > CS
@@ -193,7 +191,7 @@ Module Edit
             ' restores the contents from before the edit.
             DoMenu(DoIndex) = -DoMenu(DoIndex)
             DoIndex = DoIndex - 1
-            If DoIndex < 0 Then DoIndex = 100
+            If DoIndex < 0 Then DoIndex = DoMax
             WriteF = True
             With FormDataA(FN)
                 ' The current cell is set before the selection because moving the current cell can
@@ -246,7 +244,7 @@ Module Edit
         ' The index steps forward before the sign flips back, mirroring UnDo, which flips and then
         ' steps back.
         DoIndex = DoIndex + 1
-        If DoIndex > 100 Then DoIndex = 0
+        If DoIndex > DoMax Then DoIndex = 0
         DoMenu(DoIndex) = -DoMenu(DoIndex)
 
         M = DoMenu(DoIndex)
@@ -368,7 +366,7 @@ Module Edit
         ' Undo records live in a ring of 101 slots (0 to 100). The slot after the new record is
         ' zeroed so redo stops there and any older redo chain is dropped.
         DoIndex = DoIndex + 1
-        If DoIndex > 100 Then DoIndex = 0
+        If DoIndex > DoMax Then DoIndex = 0
         DoMenu(DoIndex) = PW
         DoFormNo(DoIndex) = QW
         DoIS(DoIndex) = I1 : DoIE(DoIndex) = I2
@@ -385,23 +383,23 @@ Module Edit
         ' hide 7 to 9. Edits to form 7 hide 8 only while TCountF is False. GetDo repeats this for
         ' undo and redo.
         Select Case QW
-            Case Is = 1
-                If FormDataA(7).Visible Then FormDataA(7).Visible = False
-                If FormDataA(8).Visible Then FormDataA(8).Visible = False
-            Case Is = 4, 5
-                If FormDataA(8).Visible Then FormDataA(8).Visible = False
-                If FormDataA(9).Visible Then FormDataA(9).Visible = False
-            Case Is = 6
-                If FormDataA(7).Visible Then FormDataA(7).Visible = False
-                If FormDataA(8).Visible Then FormDataA(8).Visible = False
-                If FormDataA(9).Visible Then FormDataA(9).Visible = False
-            Case Is = 7
+            Case Is = pDataR
+                If FormDataA(pDataL).Visible Then FormDataA(pDataL).Visible = False
+                If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
+            Case Is = pDataT, pDataC
+                If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
+                If FormDataA(pTableC).Visible Then FormDataA(pTableC).Visible = False
+            Case Is = pDataD
+                If FormDataA(pDataL).Visible Then FormDataA(pDataL).Visible = False
+                If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
+                If FormDataA(pTableC).Visible Then FormDataA(pTableC).Visible = False
+            Case Is = pDataL
                 If TCountF = False Then
-                    If FormDataA(8).Visible Then FormDataA(8).Visible = False
+                    If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
                 End If
         End Select
         N = DoIndex + 1
-        If N > 100 Then N = 0
+        If N > DoMax Then N = 0
 
         DoMenu(N) = 0
         FormMain.SetMenuDo()
@@ -425,19 +423,19 @@ Module Edit
         End Try
 
         Select Case QW
-            Case Is = 1
-                If FormDataA(7).Visible Then FormDataA(7).Visible = False
-                If FormDataA(8).Visible Then FormDataA(8).Visible = False
-            Case Is = 4, 5
-                If FormDataA(8).Visible Then FormDataA(8).Visible = False
-                If FormDataA(9).Visible Then FormDataA(9).Visible = False
-            Case Is = 6
-                If FormDataA(7).Visible Then FormDataA(7).Visible = False
-                If FormDataA(8).Visible Then FormDataA(8).Visible = False
-                If FormDataA(9).Visible Then FormDataA(9).Visible = False
-            Case Is = 7
+            Case Is = pDataR
+                If FormDataA(pDataL).Visible Then FormDataA(pDataL).Visible = False
+                If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
+            Case Is = pDataT, pDataC
+                If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
+                If FormDataA(pTableC).Visible Then FormDataA(pTableC).Visible = False
+            Case Is = pDataD
+                If FormDataA(pDataL).Visible Then FormDataA(pDataL).Visible = False
+                If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
+                If FormDataA(pTableC).Visible Then FormDataA(pTableC).Visible = False
+            Case Is = pDataL
                 If TCountF = False Then
-                    If FormDataA(8).Visible Then FormDataA(8).Visible = False
+                    If FormDataA(pTableT).Visible Then FormDataA(pTableT).Visible = False
                 End If
 
         End Select
@@ -466,7 +464,7 @@ Module Edit
                     Exit Do
                 End If
                 N = N - 1
-                If N < 0 Then N = 100
+                If N < 0 Then N = DoMax
             Else
                 Exit Sub
             End If
@@ -482,12 +480,12 @@ Module Edit
             M = DoMenu(I)
             If M > 0 Then
                 Select Case DoFormNo(I)
-                    Case 7 To 9
+                    Case pDataL To pTableC
                         DoMenu(I) = 0
                         Exit Do
                     Case Else
                         I = I - 1
-                        If I < 0 Then I = 100
+                        If I < 0 Then I = DoMax
                 End Select
             Else
                 Exit Sub
@@ -501,7 +499,7 @@ Module Edit
         Dim A(3) As String
         With FormDataA(QW)
             Select Case QW
-                Case Is = 1
+                Case Is = pDataR
                     .NE = NR
                     SetTitle(QW, "コース,略名")
                     For N = 1 To .NE
@@ -509,7 +507,7 @@ Module Edit
                             .DataGridView1.Rows(N - 1).Cells(M - 1).Value = RName(N, M - 1)
                         Next M
                     Next N
-                Case Is = 2
+                Case Is = pDataG
                     .NE = NG
                     SetTitle(QW, "グループ")
                     For N = 1 To .NE
@@ -517,7 +515,7 @@ Module Edit
                             .DataGridView1.Rows(N - 1).Cells(M - 1).Value = GName(N, M - 1)
                         Next M
                     Next N
-                Case Is = 3
+                Case Is = pDataS
                     .NE = NS
                     SetTitle(QW, "科目")
                     For N = 1 To .NE
@@ -525,7 +523,7 @@ Module Edit
                             .DataGridView1.Rows(N - 1).Cells(M - 1).Value = SName(N, M - 1)
                         Next M
                     Next N
-                Case Is = 4
+                Case Is = pDataT
                     .NE = NT
                     SetTitle(QW, "教師,確定回数,確定時間,グループ,割付条件,区切,特定教室")
                     For N = 1 To .NE
@@ -533,7 +531,7 @@ Module Edit
                             .DataGridView1.Rows(N - 1).Cells(M - 1).Value = TName(N, M - 1)
                         Next M
                     Next N
-                Case Is = 5
+                Case Is = pDataC
                     .NE = NC
                     SetTitle(QW, "教室,コース,グループ,区切")
                     For N = 1 To .NE
@@ -541,7 +539,7 @@ Module Edit
                             .DataGridView1.Rows(N - 1).Cells(M - 1).Value = CName(N, M - 1)
                         Next M
                     Next N
-                Case Is = 6
+                Case Is = pDataD
                     .NE = ND
                     SetTitle(QW, "日付,曜日,時数")
                     For N = 1 To .NE
@@ -549,11 +547,11 @@ Module Edit
                             .DataGridView1.Rows(N - 1).Cells(M - 1).Value = DName(N, M - 1)
                         Next M
                     Next N
-                Case Is = 7
+                Case Is = pDataL
                     DisplayLTable()
-                Case Is = 8
+                Case Is = pTableT
                     DisplayTTable()
-                Case Is = 9
+                Case Is = pTableC
                     DisplayCTable()
             End Select
             ' Rows past the data count are blanked up to MMax so leftover rows do not read back as
@@ -629,13 +627,13 @@ Module Edit
 
     Public Sub GetData(ByVal QW As Integer)
         Dim N, M, NO As Integer
-        Dim DOH(10) As Integer
+        Dim DOH(MDay) As Integer
         With FormDataA(QW)
             ' Unchanged forms are skipped. SetData and GetData clear ChangeF.
             If .ChangeF = False Then Exit Sub
             .NE = GetDataN(QW)
             Select Case QW
-                Case Is = 1
+                Case Is = pDataR
                     NO = NR
                     NR = .NE
                     For N = 1 To .NE
@@ -645,9 +643,9 @@ Module Edit
                     Next N
                     ' Form 7 has NR*3+2 rows, so a change in NR invalidates its recorded row
                     ' positions.
-                    If NR <> NO Then SetStartDo1(7)
+                    If NR <> NO Then SetStartDo1(pDataL)
                     SetCourse() : SetTime()
-                Case Is = 2
+                Case Is = pDataG
                     NG = .NE
                     For N = 1 To .NE
                         For M = 1 To .JN
@@ -655,14 +653,14 @@ Module Edit
                         Next M
                     Next N
                     SetGroupC() : SetGroupT()
-                Case Is = 3
+                Case Is = pDataS
                     NS = .NE
                     For N = 1 To .NE
                         For M = 1 To .JN
                             SName(N, M - 1) = .DataGridView1.Rows(N - 1).Cells(M - 1).Value
                         Next M
                     Next N
-                Case Is = 4
+                Case Is = pDataT
                     NO = NT
                     NT = GetNT(.NE)
                     For N = 1 To NT
@@ -670,9 +668,9 @@ Module Edit
                             TName(N, M - 1) = .DataGridView1.Rows(N - 1).Cells(M - 1).Value
                         Next M
                     Next N
-                    If NT <> NO Then SetStartDo1(8)
+                    If NT <> NO Then SetStartDo1(pTableT)
                     SetKOrder() : SetGroupT() : SetTPara() : SetTRoom()
-                Case Is = 5
+                Case Is = pDataC
                     NO = NC
                     NC = GetNC(.NE)
 
@@ -684,10 +682,10 @@ Module Edit
                             CName(N, M - 1) = .DataGridView1.Rows(N - 1).Cells(M - 1).Value
                         Next M
                     Next N
-                    If NC <> NO Then SetStartDo1(9)
+                    If NC <> NO Then SetStartDo1(pTableC)
                     SetCourse()
                     SetGroupC() : SetTime()
-                Case Is = 6
+                Case Is = pDataD
                     NO = ND
                     ' The old hours per day are saved first, so a change in any day's hour count
                     ' can cut the undo history for the timetable views.
@@ -720,7 +718,7 @@ Module Edit
                     End Select
                     SetDH() : SetTime()
 
-                Case Is = 7
+                Case Is = pDataL
                     For N = 1 To NL
                         For M = 1 To NDH
                             DataL(N, ColD(M), ColH(M)) = .DataGridView1.Rows(N - 1).Cells(M - 1).Value
@@ -888,7 +886,7 @@ Module Edit
 
     Public Sub SetDataAll()
         Dim N As Integer
-        For N = 1 To 9
+        For N = 1 To NFormData
             ' Only loaded forms are filled. GetDataAll visits all nine and relies on ChangeF.
             If FormDataA(N).LoadF Then
                 SetData(N)
@@ -899,7 +897,7 @@ Module Edit
 
     Public Sub GetDataAll()
         Dim N As Integer
-        For N = 1 To 9
+        For N = 1 To NFormData
             GetData(N)
         Next N
     End Sub
@@ -907,14 +905,14 @@ Module Edit
     Public Sub DisplayLTable()
         Dim N, M As Integer
         NL = NR * 3 + 2
-        With FormDataA(7)
+        With FormDataA(pDataL)
             If NDH = 0 Then
                 If .LoadF Then .Visible = False
             Else
                 If .LoadF Then
                     .NE = NL : .JN = NDH : .MMax = NL
                     With .DataGridView1
-                        SetTitleDH(FormDataA(7).DataGridView1, NL, FormDataA(7).FixColN)
+                        SetTitleDH(FormDataA(pDataL).DataGridView1, NL, FormDataA(pDataL).FixColN)
                         For N = 1 To NL
                             ' Rows come in threes per course. Example: N=3, 4, 5 give RName(1,1)
                             ' with WS(1), WS(2), WS(3). Rows 1 and 2 use RName(0,1).
@@ -936,22 +934,22 @@ Module Edit
 
     Public Sub DisplayTTable()
         Dim N, M As Integer
-        With FormDataA(8)
+        With FormDataA(pTableT)
             If NT = 0 Or NDH = 0 Then
                 If .LoadF Then .Visible = False
             Else
                 If .LoadF Then
                     .NE = NT : .JN = NDH : .MMax = NT
                     With .DataGridView1
-                        SetTitleDH(FormDataA(8).DataGridView1, NT, FormDataA(8).FixColN)
+                        SetTitleDH(FormDataA(pTableT).DataGridView1, NT, FormDataA(pTableT).FixColN)
                         .Columns(0).HeaderCell.Value = "今回"
                         .Columns(1).HeaderCell.Value = "年間"
                         For N = 1 To NT
-                            .Rows(N - 1).HeaderCell.Value = TName(N, 0)
+                            .Rows(N - 1).HeaderCell.Value = TName(N, jtName)
                             .Rows(N - 1).Cells(0).Value = GetNow(N)
                             .Rows(N - 1).Cells(1).Value = GetAfter(N)
                             For M = 1 To NDH
-                                DispTKoma(FormDataA(8).DataGridView1, N, N, ColD(M), ColH(M))
+                                DispTKoma(FormDataA(pTableT).DataGridView1, N, N, ColD(M), ColH(M))
                             Next M
                         Next N
                     End With
@@ -971,7 +969,7 @@ Module Edit
         Dim K1 As String
         If F > -30000 Then
             C = Math.Abs(F)
-            K1 = CName(C, 0)
+            K1 = CName(C, jcName)
         Else
             C = 0
             ' Values at or below -30000 encode N = -30000-F: a mark when N<10, otherwise course
@@ -1024,16 +1022,16 @@ Module Edit
     Public Sub DisplayCTable()
         Dim N, M As Integer
 
-        With FormDataA(9)
+        With FormDataA(pTableC)
             If NC = 0 Or NDH = 0 Then
                 If .LoadF Then .Visible = False
             Else
                 If .LoadF Then
                     .NE = NX : .JN = NDH : .MMax = NX
                     With .DataGridView1
-                        SetTitleDH(FormDataA(9).DataGridView1, NX, FormDataA(9).FixColN)
+                        SetTitleDH(FormDataA(pTableC).DataGridView1, NX, FormDataA(pTableC).FixColN)
                         For N = 1 To NX
-                            .Rows(N - 1).HeaderCell.Value = CName(N, 0)
+                            .Rows(N - 1).HeaderCell.Value = CName(N, jcName)
                             For M = 1 To NDH
                                 DispCKoma(N, ColD(M), ColH(M))
                             Next M
@@ -1049,7 +1047,7 @@ Module Edit
         Dim F, JJ As Integer
         Dim BC, SC As System.Drawing.Color
         F = CTable(C, D, H)
-        With FormDataA(9).DataGridView1
+        With FormDataA(pTableC).DataGridView1
             ' Unlike the teacher grid, this grid has no fixed columns before the timetable.
             JJ = ColPos(D, H) - 1
             If F > 0 Or F < -30000 Then

@@ -11,15 +11,15 @@ Module Print
     Private GXH As Single
     Private GYH As Single
     Private Sepa(200) As Integer
-    Private TSepa(200) As Integer
-    Private CSepa(105) As Integer
+    Private TSepa(MT) As Integer
+    Private CSepa(MX) As Integer
 
     Private Pen1 As New System.Drawing.Pen(Color.Black)
     Private Pen2 As New System.Drawing.Pen(Color.Black)
 
     Public Sub PrintTTM()
 
-        If MenuNo < 7 Then
+        If MenuNo < pDataL Then
             PrintData()
         Else
             PrintGALBETIA()
@@ -66,7 +66,7 @@ Module Print
             ' Lines per row: the period itself, plus one for the subject and two for start and end
             ' times.
             KomaH = 1
-            If MenuNo = 8 Then
+            If MenuNo = pTableT Then
                 If KamokuF Then KomaH = KomaH + 1
                 If JikokuF Then KomaH = KomaH + 2
             End If
@@ -87,7 +87,7 @@ Module Print
                 Next
             Else
                 Dim E As Integer
-                If MenuNo = 8 Then
+                If MenuNo = pTableT Then
                     E = 2
                 Else
                     E = 0
@@ -99,7 +99,7 @@ Module Print
                     ColWidth(I) = (Cl + 1) * PrintCharW
                 Next
             End If
-            If MenuNo = 8 Then
+            If MenuNo = pTableT Then
                 ColWidth(NDH + 1) = 5 * PrintCharW
                 ColWidth(NDH + 2) = 5 * PrintCharW
             End If
@@ -131,7 +131,7 @@ Module Print
                 ' The last band must also hold the two 5-character count columns. If they do not
                 ' fit, Nb stays False and one more band is made with Day1 > Day2. It has no days
                 ' and only the count columns.
-                If MenuNo = 8 Then
+                If MenuNo = pTableT Then
                     If Day2 = ND Then
                         W = W + 10
                         Nb = True
@@ -178,7 +178,7 @@ Module Print
         GY = GY + 3 * PrintCharH
         Select Case MenuNo - 7
             Case 0
-                With FormDataA(7).DataGridView1
+                With FormDataA(pDataL).DataGridView1
                     For I = W To [Wend]
                         ' True is -1 in VB, so the negation gives 1: a thick line under rows 2, 5,
                         ' 8 and so on.
@@ -198,7 +198,7 @@ Module Print
                 SetTSepa()
                 For I = W To [Wend]
                     Sepa(I) = TSepa(I)
-                    PrintG(ColLeft(0), GY, UStr(TName(I, 0), C(0)))
+                    PrintG(ColLeft(0), GY, UStr(TName(I, jtName), C(0)))
                     For I1 = Day1 To Day2
                         For J = 1 To DayHour(I1)
                             K = ColPos(I1, J)
@@ -220,7 +220,7 @@ Module Print
                 SetCSepa()
                 For I = W To [Wend]
                     Sepa(I) = CSepa(I)
-                    PrintG(ColLeft(0), GY, UStr(CName(I, 0), C(0)))
+                    PrintG(ColLeft(0), GY, UStr(CName(I, jcName), C(0)))
                     For I1 = Day1 To Day2
                         For J = 1 To DayHour(I1)
                             K = ColPos(I1, J)
@@ -387,8 +387,9 @@ Module Print
 
         Dim I As Integer
         For I = 1 To NT
-            ' A non-empty TName(I, 5) marks a group end and draws a thick line under that teacher.
-            If TName(I, 5) > "" Then TSepa(I) = 1
+            ' A non-empty TName(I, jtSepa) marks a group end and draws a thick line under that
+            ' teacher.
+            If TName(I, jtSepa) > "" Then TSepa(I) = 1
         Next
     End Sub
 
@@ -397,7 +398,7 @@ Module Print
 
         Dim I As Integer
         For I = 1 To NC
-            If CName(I, 3) > "" Then CSepa(I) = 1
+            If CName(I, jcSepa) > "" Then CSepa(I) = 1
         Next
     End Sub
 
@@ -405,13 +406,13 @@ Module Print
 
         Select Case MenuNo
             ' Menu 7 prints as a timetable grid but copies through ClipData like the data menus.
-            Case Is < 8
+            Case Is < pTableT
                 ClipT = ""
                 ClipData()
                 SetClipData()
-            Case 8
+            Case pTableT
                 ClipTTable()
-            Case 9
+            Case pTableC
                 ClipCTable()
         End Select
         MsgOkI("クリップボードにデータをコピーしました。")
@@ -427,7 +428,7 @@ Module Print
         T = T + vbTab + "今回"
         T = T + vbTab + "年間" + vbCrLf
         For I = PA To PB
-            T = T + TName(I, 0)
+            T = T + TName(I, jtName)
 
             For D = 1 To ND
                 For H = 1 To DayHour(D)
@@ -464,7 +465,7 @@ Module Print
 
         T = GetDHLine() + vbCrLf
         For I = PA To PB
-            T = T + CName(I, 0)
+            T = T + CName(I, jcName)
             For D = 1 To ND
                 For H = 1 To DayHour(D)
                     T = T + vbTab + GetCKoma(I, D, H)

@@ -89,14 +89,14 @@ Module TTX
         FileName = ""
         NT = UBound(XT)
         For k = 1 To NT
-            TName(k, 0) = XT(k)
+            TName(k, jtName) = XT(k)
             For m = 1 To jnT
                 TName(k, m) = ""
             Next
         Next
         NC = UBound(XC)
         For k = 1 To NC
-            CName(k, 0) = XC(k)
+            CName(k, jcName) = XC(k)
         Next
         NS = UBound(XS)
         For k = 1 To NS
@@ -117,7 +117,7 @@ Module TTX
         Dim C, D, H, k, P, X, T As Integer
 
         For C = 1 To NX
-            X = Array.IndexOf(XC, CName(C, 0), 1)
+            X = Array.IndexOf(XC, CName(C, jcName), 1)
             If X > 0 Then
                 For D = 1 To ND
                     For H = 1 To DayHour(D)
@@ -127,7 +127,7 @@ Module TTX
                             k = XTable(X, (P Mod 10000) \ 100, P Mod 100)
                             If k > 0 Then
                                 For T = NT To 1 Step -1
-                                    If TName(T, 0) = XT(k) Then Exit For
+                                    If TName(T, jtName) = XT(k) Then Exit For
                                 Next
                             End If
                             If T > 0 AndAlso TTable(T, D, H) = 0 Then

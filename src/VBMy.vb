@@ -243,8 +243,8 @@ Module VBMy
         ''' the p constants pYearN to pNowTime.
         ''' </summary>
         Public Sub Initialize()
-            ReDim CheckF(13)
-            ReDim CheckV(13)
+            ReDim CheckF(NPara)
+            ReDim CheckV(NPara)
         End Sub
     End Structure
 
@@ -472,14 +472,11 @@ Module VBMy
     ''' warning that the named step cannot be undone.
     ''' </summary>
     Public Sub QuerySaveGALBETIA(Optional ByVal M As String = Nothing)
-        Dim YCA As Integer, MsgBoxC As String
+        Dim MsgBoxC As String
         If IsNothing(M) Then MsgBoxC = "" Else MsgBoxC = M & "を実行すると、監督割を元の状態に戻せなくなります。" & vbCrLf
         If WriteF = True Then
             MsgBoxC = "データが変更されています。" & vbCrLf & MsgBoxC & "保存しますか？"
-            ' Option Strict Off lets the MsgBoxResult go into an Integer and compare against the
-            ' enum cases.
-            YCA = MsgBox(MsgBoxC, MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, AppName)
-            Select Case YCA
+            Select Case MsgBox(MsgBoxC, MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Exclamation, AppName)
                 Case MsgBoxResult.Yes
                     OverWriteGALBETIA()
                 Case MsgBoxResult.No
@@ -498,10 +495,8 @@ Module VBMy
     ''' False and FileName still empty.
     ''' </summary>
     Public Sub OverWriteGALBETIA()
-        Dim FE As String
         If FileName = "" Then
-            FE = ".galbetia"
-            InputSaveFileName(FileName, FE)
+            InputSaveFileName(FileName, ".galbetia")
             If Not OkF Then Exit Sub
         End If
         SaveGALBETIA()

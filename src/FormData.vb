@@ -59,7 +59,7 @@ Friend Class FormData
 
         FixColN = 0
         Select Case FormNo
-            Case 1 '講座名
+            Case pDataR '講座名
                 MMax = 30
                 JN = 2
                 DHViewF = False
@@ -69,7 +69,7 @@ Friend Class FormData
                 MaxW(2) = 2 * 2
                 Text = "コース名"
                 HelpA = "Course"
-            Case 2 'グループ
+            Case pDataG 'グループ
                 MMax = 30
                 JN = 1
                 DHViewF = False
@@ -78,7 +78,7 @@ Friend Class FormData
                 MaxW(1) = 5 * 2
                 Text = "グループ名"
                 HelpA = "Group"
-            Case 3 '科目
+            Case pDataS '科目
                 MMax = 300
                 JN = 1
                 DHViewF = False
@@ -87,7 +87,7 @@ Friend Class FormData
                 MaxW(1) = 4 * 2
                 Text = "科目名"
                 HelpA = "Subject"
-            Case 4 '教師名
+            Case pDataT '教師名
                 MMax = 200
                 JN = 7
                 DHViewF = False
@@ -102,7 +102,7 @@ Friend Class FormData
                 MaxW(7) = 6 * 2
                 Text = "教師名"
                 HelpA = "Teacher"
-            Case 5 '教室名
+            Case pDataC '教室名
                 MMax = 100
                 JN = 4
                 DHViewF = False
@@ -114,7 +114,7 @@ Friend Class FormData
                 MaxW(4) = 2 * 2
                 Text = "教室名"
                 HelpA = "Room"
-            Case 6 '日程
+            Case pDataD '日程
                 MMax = 10
                 JN = 3
                 DHViewF = False
@@ -125,7 +125,7 @@ Friend Class FormData
                 MaxW(3) = 2 * 2
                 Text = "日程"
                 HelpA = "Nittei"
-            Case 7 '時程表
+            Case pDataL '時程表
                 ' Every third row (3, 6, ...) is edited through Combo1 in SetText; the other rows
                 ' use the text box.
                 MMax = NR * 3 + 2
@@ -138,7 +138,7 @@ Friend Class FormData
                 Next
                 Text = "時程表"
                 HelpA = "Jitei"
-            Case 8 '教師別の時間割表示
+            Case pTableT '教師別の時間割表示
                 MMax = NT
                 JN = NDH
                 DHViewF = True
@@ -154,7 +154,7 @@ Friend Class FormData
                 Next
                 Text = "教師別監督表"
                 HelpA = "TTable"
-            Case 9 '教室別の時間割表示
+            Case pTableC '教室別の時間割表示
                 MMax = NX
                 JN = NDH
                 DHViewF = True
@@ -174,7 +174,7 @@ Friend Class FormData
             .ColumnCount = FixColN + JN
             ' Freezing the last fixed column also freezes every column to its left.
             If FixColN > 0 Then DataGridView1.Columns(FixColN - 1).Frozen = True
-            If FormNo = 8 Then
+            If FormNo = pTableT Then
                 For JA = 1 To 2
                     ' The fixed columns are not sortable either, so every column in form 8 is
                     ' NotSortable.
@@ -247,13 +247,13 @@ Friend Class FormData
 	
     Sub SetComboAll()
         Select Case FormNo
-            Case 4
+            Case pDataT
                 SetCombo(FormDataA(FormNo).Combo1, 2)
                 SetCombo(FormDataA(FormNo).Combo2, 4)
-            Case 5
+            Case pDataC
                 SetCombo(FormDataA(FormNo).Combo1, 1)
                 SetCombo(FormDataA(FormNo).Combo2, 2)
-            Case 7
+            Case pDataL
                 SetCombo(FormDataA(FormNo).Combo1, 3)
         End Select
     End Sub
@@ -305,7 +305,7 @@ Friend Class FormData
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If e.ColumnIndex >= 0 And e.RowIndex >= 0 Then
             Select Case FormNo
-                Case 4 'コース名
+                Case pDataT 'コース名
                     ' IP and JP must be set here, because SetSepa and SetTRoom record undo at IP,
                     ' JP.
                     IP = DataGridView1.CurrentCell.RowIndex + 1
@@ -313,17 +313,17 @@ Friend Class FormData
                     Select Case JP - 1
                         ' Column index 5 toggles the separator mark and column index 6 opens the
                         ' room picker; other columns get the normal edit box.
-                        Case 5
+                        Case jtSepa
                             SetSepa()
                             Exit Sub
-                        Case 6
+                        Case jtRoom
                             SetTRoom()
                             Exit Sub
                     End Select
-                Case 5
+                Case pDataC
                     IP = DataGridView1.CurrentCell.RowIndex + 1
                     JP = DataGridView1.CurrentCell.ColumnIndex + 1
-                    If JP - 1 = 3 Then
+                    If JP - 1 = jcSepa Then
                         SetSepa()
                         Exit Sub
                     End If
@@ -374,13 +374,11 @@ Friend Class FormData
 	
     Private Sub DataGridView1_CellPainting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DataGridView1.CellPainting
         Dim IP, JP As Integer
-        ' This NC is local; inside this handler it hides the room count NC that SetTRoom uses.
         Dim KC As Integer
-        Dim NC As Integer
+        Dim SelectedF As Integer
         Dim MC As System.Drawing.Color
         Dim KB, KT, KR, KL As Integer
         Dim e1 As System.Windows.Forms.DataGridViewPaintParts
-        Dim Rect As Rectangle
 
         IP = e.RowIndex + 1
         JP = e.ColumnIndex + 1
@@ -393,23 +391,19 @@ Friend Class FormData
                         ' ND, gets a dark grey line at its right edge.
                         If ColD(KC) < ND And ColH(KC) = DayHour(ColD(KC)) Then
                             If (e.PaintParts And DataGridViewPaintParts.SelectionBackground) = DataGridViewPaintParts.SelectionBackground AndAlso (e.State And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
-                                NC = 1
+                                SelectedF = 1
                             Else
-                                NC = 0
+                                SelectedF = 0
                             End If
-                            If NC Then
+                            If SelectedF Then
                                 MC = e.CellStyle.SelectionBackColor
                             Else
                                 MC = e.CellStyle.BackColor
                             End If
-                            Rect = e.CellBounds
-                            KL = Rect.Left
-                            Rect = e.CellBounds
-                            KR = KL + Rect.Width - 2
-                            Rect = e.CellBounds
-                            KT = Rect.Top
-                            Rect = e.CellBounds
-                            KB = KT + Rect.Height - 2
+                            KL = e.CellBounds.Left
+                            KR = KL + e.CellBounds.Width - 2
+                            KT = e.CellBounds.Top
+                            KB = KT + e.CellBounds.Height - 2
 
                             Using KBrush As New SolidBrush(MC)
                                 e.Graphics.FillRectangle(KBrush, e.CellBounds)
@@ -603,7 +597,7 @@ Friend Class FormData
         Dim RectangleA As Rectangle
 
 
-        If FormNo > 7 Then
+        If FormNo > pDataL Then
 
         Else
             ' KeyF stays True while the box is being filled, so setting ComboA.Text does not
@@ -613,27 +607,27 @@ Friend Class FormData
             JP = DataGridView1.CurrentCell.ColumnIndex + 1
             BoxType = btText
             Select Case FormNo
-                Case 4
+                Case pDataT
                     Select Case JP - 1
-                        Case 1
+                        Case jtKaisuu
                             BoxType = btNumeric
-                        Case 3
+                        Case jtGroup
                             BoxType = btCombo
                             ComboA = Combo1
-                        Case 4
+                        Case jtPara
                             BoxType = btCombo
                             ComboA = Combo2
                     End Select
-                Case 5
+                Case pDataC
                     Select Case JP - 1
-                        Case 1
+                        Case jcCourse
                             BoxType = btCombo
                             ComboA = Combo1
-                        Case 2
+                        Case jcGroup
                             BoxType = btCombo
                             ComboA = Combo2
                     End Select
-                Case 7
+                Case pDataL
                     ' In the schedule table, rows 3, 6, 9 and so on use Combo1.
                     If IP Mod 3 = 0 Then
                         BoxType = btCombo
@@ -726,7 +720,7 @@ Friend Class FormData
                 ' The cell is written and an undo step is recorded only when the text actually
                 ' changed.
                 If OldText <> TextA Then
-                    If FormNo = 6 Then
+                    If FormNo = pDataD Then
                         If JP = 3 Then
                             ' For the schedule form, column 3 is passed to CheckTextLeave before
                             ' the value is stored.
@@ -779,7 +773,7 @@ Friend Class FormData
         Do Until CName1 = ""
             TextA = ReadStr(CName1)
             For IA = 1 To NC
-                If TextA = CName(IA, 0) Then
+                If TextA = CName(IA, jcName) Then
                     SelectedA(IA) = True
                     Exit For
                 End If
@@ -789,7 +783,7 @@ Friend Class FormData
         With FormSelectRoom.List1
             .Items.Clear()
             For IA = 1 To NC
-                .Items.Add(CName(IA, 0))
+                .Items.Add(CName(IA, jcName))
                 .SetSelected(IA - 1, SelectedA(IA))
             Next
         End With
@@ -805,9 +799,9 @@ Friend Class FormData
                 For IA = 1 To NC
                     If .GetSelected(IA - 1) = True Then
                         If TextA = "" Then
-                            TextA = CName(IA, 0)
+                            TextA = CName(IA, jcName)
                         Else
-                            TextA = TextA & "," & CName(IA, 0)
+                            TextA = TextA & "," & CName(IA, jcName)
                         End If
                     End If
                 Next

@@ -47,7 +47,7 @@ Friend Class FormExe
     Sub DisplayKomaTry(ByVal C As Integer, ByVal K1 As Integer, ByVal K2 As Integer)
         ' Str adds a leading space for non-negative values, so Str(3) gives " 3" and no separator
         ' is needed.
-        Label2.Text = GetDayName(K1) & Str(K2) & " 限 " & CName(C, 0)
+        Label2.Text = GetDayName(K1) & Str(K2) & " 限 " & CName(C, jcName)
         Label2.Refresh()
     End Sub
 End Class

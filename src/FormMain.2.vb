@@ -53,13 +53,11 @@ Partial Friend Class FormMain
         '共通の名称
         RName(0, 1) = "共通"
 
-        Dim C As String
-        Dim F As System.Windows.Forms.Form
         'フォームデータ格納変数の設定
         Dim I As Integer
         ' Slots 1 to 9 are indexed by form number. 8 is the teacher timetable grid and 9 the class
         ' grid, and the menu handlers branch on these numbers.
-        For I = 1 To 9
+        For I = 1 To NFormData
             FormDataA(I) = New FormData()
             FormDataA(I).FormNo = I
         Next I
@@ -87,9 +85,7 @@ Partial Friend Class FormMain
         Call StartVerUp()
 
         'フォーム設定の読込
-        F = Me
-        C = Nothing
-        Call LoadForm(F, C)
+        Call LoadForm(Me, Nothing)
 
         '拡張子チェック
         Call CheckExt(".galbetia")
@@ -180,7 +176,7 @@ Partial Friend Class FormMain
                     Select Case .FormNo
                         ' Forms 1 to 7 are plain data grids; only forms below 7 allow whole-line
                         ' operations.
-                        Case Is < 8
+                        Case Is < pTableT
                             mnuCut.Enabled = True
                             mnuCopy.Enabled = True
                             mnuDelete.Enabled = True
@@ -191,7 +187,7 @@ Partial Friend Class FormMain
                             If IA < IB Then
                                 mnuDuplicate.Enabled = True
                             End If
-                            If .FormNo < 7 Then
+                            If .FormNo < pDataL Then
                                 If CheckSelectRow(.DataGridView1) = True Then
                                     mnuLineCut.Enabled = True
                                     If Len(My.Computer.Clipboard.GetText) > 0 Then
@@ -203,7 +199,7 @@ Partial Friend Class FormMain
                                 End If
                             End If
                             mnuDirection.Enabled = True
-                        Case 8
+                        Case pTableT
                             ' On form 8 the first two grid columns are not slots, so slot index =
                             ' grid column - 2. A start in those columns is moved to column 3; a selection
                             ' that lies wholly in them enables no slot action.
@@ -253,7 +249,7 @@ Partial Friend Class FormMain
                                 mnuSuppTCancel.Enabled = True
                             End If
                             mnuClip.Enabled = UsableA
-                        Case 9
+                        Case pTableC
                             If IA = IB And JA = JB Then
                                 ' The class grid has no leading label columns, so JA is used
                                 ' directly as the slot index.
@@ -315,11 +311,11 @@ Partial Friend Class FormMain
 			If ActiveFormDataNo > 0 Then
 				With FormDataA(ActiveFormDataNo)
 					Select Case ActiveFormDataNo
-						Case 8
+						Case pTableT
                             Call GetSelectCells(.DataGridView1, IA, JA, IB, JB)
                             mnuJustifyRange.Enabled = True
                             mnuVerifyRange.Enabled = True
-						Case 9
+						Case pTableC
                             Call GetSelectCells(.DataGridView1, IA, JA, IB, JB)
 							mnuTryRange.Enabled = True
 					End Select
@@ -367,10 +363,9 @@ Partial Friend Class FormMain
     'Main用MouseDownポップアップメニュー
     Sub SetPopUpMenu(ByRef dgv1 As System.Windows.Forms.DataGridView, ByVal X As Integer, ByVal Y As Integer, ByRef FormNo As Integer, ByRef JN As Integer)
         Dim I, A, CA, CB As Integer
-        Dim F1 As Boolean
         Call GetSelectCells(dgv1, IA, JA, IB, JB)
         Select Case FormNo
-            Case Is < 8
+            Case Is < pTableT
                 pumCut.Visible = True
                 pumCopy.Visible = True
                 pumAppend.Visible = False
@@ -390,9 +385,8 @@ Partial Friend Class FormMain
                 If IA < IB Then
                     pumDuplicate.Visible = True
                 End If
-                If FormNo < 7 Then
-                    F1 = CheckSelectRow(dgv1)
-                    If F1 = True Then
+                If FormNo < pDataL Then
+                    If CheckSelectRow(dgv1) = True Then
                         pumEditSepa1.Visible = True
                         pumLineCut.Visible = True
                         pumLineInsert.Visible = True
@@ -404,7 +398,7 @@ Partial Friend Class FormMain
                     End If
                 End If
                 ContextMenuStrip1.Show(dgv1, New System.Drawing.Point(X, Y))
-            Case 8
+            Case pTableT
                 ' If the whole selection lies in the two label columns, no menu is shown. If only
                 ' the start does, it moves to column 3.
                 If JB <= 2 Then
@@ -471,7 +465,7 @@ Partial Friend Class FormMain
                     pumPasteTable.Enabled = False
                 End If
                 ContextMenuStrip2.Show(dgv1, New System.Drawing.Point(X, Y))
-            Case 9
+            Case pTableC
                 pumSuppT.Visible = False
                 pumSuppC.Visible = False
                 pumSepaM1.Visible = False
@@ -605,7 +599,6 @@ Partial Friend Class FormMain
 	'ファイルメニュー
 	Private Sub MenuFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileOpen.Click, mnuFileOpenNew.Click, mnuFileSave.Click, mnuFileSaveName.Click, mnuFileTT.Click, mnuFilePrint.Click, mnuFileName1.Click, mnuFileName2.Click, mnuFileName3.Click, mnuFileName4.Click, mnuFileName5.Click, mnuFileName6.Click, mnuFileName7.Click, mnuFileEnd.Click
 		Dim NoA As Integer = CInt(DirectCast(eventSender, System.Windows.Forms.ToolStripMenuItem).Tag)
-        Dim A As String
 
 		Select Case NoA
 			Case 1, 2
@@ -623,8 +616,7 @@ Partial Friend Class FormMain
                 Call OverWriteGALBETIA()
 			Case 5
                 '名前を付けて保存
-                A = ".galbetia"
-                Call InputSaveFileName(FileName, A)
+                Call InputSaveFileName(FileName, ".galbetia")
                 If OkF = False Then Exit Sub
                 Call SaveGALBETIA()
                 Call SetMainCaption()
@@ -689,7 +681,7 @@ Partial Friend Class FormMain
         ' Acts on the selection stored when the menu opened. Form 8 actions receive raw grid
         ' columns here, while the SuppressT calls subtract 2 themselves.
         Select Case ActiveFormDataNo
-            Case 8
+            Case pTableT
                 Select Case NoA
                     Case 4
                         '移動
@@ -711,13 +703,13 @@ Partial Friend Class FormMain
                         Call UnFixT(IA, IB, JA, JB)
                     Case 11
                         'クリップボードへの出力
-                        ClipT = GetBlockData(FormDataA(8).DataGridView1, IA, JA, IB, JB)
+                        ClipT = GetBlockData(FormDataA(pTableT).DataGridView1, IA, JA, IB, JB)
                         Call SetClipData()
                     Case 12
                         'テーブルの貼り付け
-                        Call PasteTable(8, IA, IB, JA, JB)
+                        Call PasteTable(pTableT, IA, IB, JA, JB)
                 End Select
-            Case 9
+            Case pTableC
                 Select Case NoA
                     Case 5
                         '外す
@@ -730,11 +722,11 @@ Partial Friend Class FormMain
                         Call UnFixC(IA, IB, JA, JB)
                     Case 11
                         'クリップボードへの出力
-                        ClipT = GetBlockData(FormDataA(9).DataGridView1, IA, JA, IB, JB)
+                        ClipT = GetBlockData(FormDataA(pTableC).DataGridView1, IA, JA, IB, JB)
                         Call SetClipData()
                     Case 12
                         'テーブルの貼り付け
-                        Call PasteTable(9, IA, IB, JA, JB)
+                        Call PasteTable(pTableC, IA, IB, JA, JB)
                 End Select
         End Select
     End Sub

@@ -32,17 +32,17 @@ Partial Friend Class FormMain
         Select Case Index
             ' Tags 1-6 open a view directly. Tags 7-9 rebuild their table before the form is
             ' shown.
-            Case Is < 7
+            Case Is < pDataL
                 FormEditShow(Index)
-            Case 7
+            Case pDataL
                 DisplayLTable()
-                FormEditShow(7)
-            Case 8
+                FormEditShow(pDataL)
+            Case pTableT
                 DisplayTTable()
-                FormEditShow(8)
-            Case 9
+                FormEditShow(pTableT)
+            Case pTableC
                 DisplayCTable()
-                FormEditShow(9)
+                FormEditShow(pTableC)
         End Select
     End Sub
 
@@ -124,7 +124,7 @@ Partial Friend Class FormMain
         End Select
         ' Adjusting and checking share Justify. JustifyNo picks the mode, and only the check mode
         ' turns on the minimum check.
-        JustifyNo = 1 : DMinCheckF = False
+        JustifyNo = cJustify : DMinCheckF = False
         Justify()
     End Sub
 
@@ -136,7 +136,7 @@ Partial Friend Class FormMain
             Case 2
                 PA = IA : PB = IB
         End Select
-        JustifyNo = 2 : DMinCheckF = True
+        JustifyNo = cVerify : DMinCheckF = True
         Justify()
     End Sub
 
@@ -244,7 +244,7 @@ Partial Friend Class FormMain
 
         ' The table view opens only when there is at least one row and one column.
         If NT > 0 And NDH > 0 Then
-            FormEditShow(8)
+            FormEditShow(pTableT)
         End If
     End Sub
 
@@ -292,12 +292,12 @@ Partial Friend Class FormMain
             swWriteData(NAux)
 
             swWriteData(TCountF)
-            swWriteData(KomaLenF(7))
-            swWriteData(KomaLenF(8))
-            swWriteData(KomaLenF(9))
-            swWriteData(KomaLen(7))
-            swWriteData(KomaLen(8))
-            swWriteData(KomaLen(9))
+            swWriteData(KomaLenF(pDataL))
+            swWriteData(KomaLenF(pTableT))
+            swWriteData(KomaLenF(pTableC))
+            swWriteData(KomaLen(pDataL))
+            swWriteData(KomaLen(pTableT))
+            swWriteData(KomaLen(pTableC))
             swWriteData(NFile)
             Dim I As Integer
             For I = 1 To NFile
@@ -352,12 +352,12 @@ Partial Friend Class FormMain
             If S > "8.14" Then
 
                 srReadData(TCountF)
-                srReadData(KomaLenF(7))
-                srReadData(KomaLenF(8))
-                srReadData(KomaLenF(9))
-                srReadData(KomaLen(7))
-                srReadData(KomaLen(8))
-                srReadData(KomaLen(9))
+                srReadData(KomaLenF(pDataL))
+                srReadData(KomaLenF(pTableT))
+                srReadData(KomaLenF(pTableC))
+                srReadData(KomaLen(pDataL))
+                srReadData(KomaLen(pTableT))
+                srReadData(KomaLen(pTableC))
                 srReadData(NFile)
                 For I = 1 To NFile
                     srReadData(UserFileName(I))
@@ -376,9 +376,9 @@ Partial Friend Class FormMain
             Else
 
                 srReadData(KomaLenF(0))
-                srReadData(KomaLen(7))
-                srReadData(KomaLen(8))
-                srReadData(KomaLen(9))
+                srReadData(KomaLen(pDataL))
+                srReadData(KomaLen(pTableT))
+                srReadData(KomaLen(pTableC))
                 Dim P() As ParaType = Para
                 Dim J0 As Integer = 0
                 srReadData(KX)
@@ -418,9 +418,9 @@ Partial Friend Class FormMain
                 If S > "8.08" Then
                     srReadData(P(J0).GroupF)
                     If S > "8.10" Then
-                        srReadData(KomaLenF(7))
-                        srReadData(KomaLenF(8))
-                        srReadData(KomaLenF(9))
+                        srReadData(KomaLenF(pDataL))
+                        srReadData(KomaLenF(pTableT))
+                        srReadData(KomaLenF(pTableC))
                         If S >= "8.12" Then
                             srReadData(P(J0).TRoomF)
                             srReadData(P(J0).TRoomP)
@@ -465,9 +465,9 @@ Partial Friend Class FormMain
         MarginRightM = 10
         NAux = 2
 
-        KomaLen(7) = 8
-        KomaLen(8) = 4
-        KomaLen(9) = 8
+        KomaLen(pDataL) = 8
+        KomaLen(pTableT) = 4
+        KomaLen(pTableC) = 8
 
         IniPara()
 
@@ -514,7 +514,7 @@ Partial Friend Class FormMain
 
         I = DoIndex + 1
         ' Wrap around, for example DoIndex 100 moves to slot 0.
-        If I > 100 Then I = 0
+        If I > DoMax Then I = 0
         I = DoMenu(I)
         If I < 0 Then
             mnuRedo.Text = "繰り返す(&R)" & WA(-I)
@@ -548,7 +548,7 @@ Partial Friend Class FormMain
     Private Sub RefreshFormAll()
         Dim FormNo, I As Integer
 
-        For FormNo = 1 To 9
+        For FormNo = 1 To NFormData
             With FormDataA(FormNo)
                 If .LoadF = True Then
                     If .Visible = True Then

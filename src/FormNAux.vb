@@ -38,7 +38,7 @@ Friend Class FormNAux
             For D = 1 To ND
                 For H = 1 To DayHour(D)
                     If CTable(C, D, H) <> 0 Or ETable(C, D, H) <> 0 Then
-                        MsgOkE(CName(C, 0) & "に監督または設定があるため、補助人数を減らせません。")
+                        MsgOkE(CName(C, jcName) & "に監督または設定があるため、補助人数を減らせません。")
                         Exit Sub
                     End If
                 Next H

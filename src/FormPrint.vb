@@ -30,7 +30,7 @@ Class FormPrint
 		End If
 
 		grpKoma.Visible = False
-		If MenuNo < 7 Then
+		If MenuNo < pDataL Then
 			chkKomaLen.Visible = False
 			cmbKomaLen.Visible = False
 		Else
@@ -45,7 +45,7 @@ Class FormPrint
 			chkKomaLen.Checked = KomaLenF(MenuNo)
 			cmbKomaLen.Text = CStr(KomaLen(MenuNo))
 
-			If MenuNo = 8 Then
+			If MenuNo = pTableT Then
 				grpKoma.Visible = True
 				chkKamoku.Checked = KamokuF
 				chkKamokuKan.Enabled = KamokuF
@@ -321,7 +321,7 @@ Class FormPrint
 			KomaLen(MenuNo) = IVal(cmbKomaLen.Text)
 		End If
 		'科目名、開始・終了時刻の印刷の取得
-		If MenuNo = 8 Then
+		If MenuNo = pTableT Then
 			KamokuF = chkKamoku.Checked
 			' This is the inverse of the load step, so that ticking Kan means printing for the
 			' supervisor only.
@@ -371,7 +371,7 @@ Class FormPrint
 	End Sub
 
 	Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
-		If MenuNo < 7 Then
+		If MenuNo < pDataL Then
 			KeisenF = False
 		Else
 			KeisenF = True

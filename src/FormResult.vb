@@ -23,7 +23,7 @@ Friend Class FormResult
         ' DisplayTTable wiped the yellow marks of the listed teachers. Not in the middle of a run,
         ' where the first listed teacher shows this form: ReDrawMark switches JustifyNo to 3.
         ' 適正化 runs with FormExe open, and 条件確認 with table 8 hidden.
-        If ReDrawMarkF And ExecutingF = False And FormDataA(8).Visible Then ReDrawMark()
+        If ReDrawMarkF And ExecutingF = False And FormDataA(pTableT).Visible Then ReDrawMark()
     End Sub
 
     Private Sub FormResult_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -42,7 +42,7 @@ Friend Class FormResult
     Private Sub List1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles List1.SelectedIndexChanged
         ' Clearing the list also lands here, with no row chosen.
         If List1.SelectedIndex < 0 Then Exit Sub
-        With FormDataA(8).DataGridView1
+        With FormDataA(pTableT).DataGridView1
             .CurrentCell = .Rows(CheckedT(List1.SelectedIndex + 1) - 1).Cells(.CurrentCell.ColumnIndex)
         End With
     End Sub

@@ -22,7 +22,7 @@ Friend Class FormSelect
             Case 1
                 Me.Text = "教室の選択"
                 For i = 1 To NUpKoma
-                    List1.Items.Add(CName(CNo(i), 0))
+                    List1.Items.Add(CName(CNo(i), jcName))
                 Next i
             Case 3
                 Me.Text = "曜日・時限の選択"

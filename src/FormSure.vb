@@ -8,7 +8,7 @@ Friend Class FormSure
 		Dim J As Integer
 		Dim K As Integer
 		Dim L As Integer
-		Dim MovedTN(200) As Integer
+		Dim MovedTN(VBMy.MT) As Integer
 		Dim M As Integer
 		Dim mC As Integer
 		Dim n As Integer
@@ -28,10 +28,10 @@ Friend Class FormSure
 				.Columns(K - 1).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
 				.Columns(K - 1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 			Next K
-			.RowHeadersWidth = VBMy.FormDataA(8).DataGridView1.RowHeadersWidth
+			.RowHeadersWidth = VBMy.FormDataA(VBMy.pTableT).DataGridView1.RowHeadersWidth
 			For L = 1 To VBMy.NDH + 2
 				.Columns(L - 1).SortMode = DataGridViewColumnSortMode.NotSortable
-				.Columns(L - 1).Width = VBMy.FormDataA(8).DataGridView1.Columns(L - 1).Width
+				.Columns(L - 1).Width = VBMy.FormDataA(VBMy.pTableT).DataGridView1.Columns(L - 1).Width
 			Next L
 		End With 
 		Me.Width = GetFormWidth(DataGridView1)
@@ -42,7 +42,7 @@ Friend Class FormSure
 		For I = 1 To VBMy.NMoved
 			i2 = VBMy.MovedT(I)
 			MovedTN(i2) = I
-			DataGridView1.Rows(I - 1).HeaderCell.Value = VBMy.TName(i2, 0)
+			DataGridView1.Rows(I - 1).HeaderCell.Value = VBMy.TName(i2, VBMy.jtName)
 			DataGridView1.Rows(I - 1).Cells(0).Value = VBMy.KNow(i2)
 			DataGridView1.Rows(I - 1).Cells(1).Value = VBMy.KAfter(i2)
 			For J = 1 To VBMy.NDH
